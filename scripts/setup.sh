@@ -1,0 +1,12 @@
+# Sourced by scripts/test.sh and scripts/start.sh: installs what BeautyParlor needs on this
+# machine (Debian packages) and sets its environment.
+root=$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)
+need=""
+for package in mono-complete xvfb xauth fonts-ipafont; do
+    dpkg -s "$package" >/dev/null 2>&1 || need="$need $package"
+done
+if [ -n "$need" ]; then
+    apt-get update -q
+    DEBIAN_FRONTEND=noninteractive apt-get install -y -q --no-install-recommends $need
+fi
+export LANG=ja_JP.UTF-8
