@@ -1,8 +1,8 @@
 # Sourced by scripts/test.sh and scripts/start.sh: installs what BeautyParlor needs on this
-# machine (Debian packages) and sets its environment.
+# machine (Debian packages), sets its environment and starts the stand-ins of README.md.
 root=$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)
 need=""
-for package in mono-complete xvfb xauth fonts-ipafont; do
+for package in mono-complete xvfb xauth fonts-ipafont mariadb-server gss-ntlmssp; do
     dpkg -s "$package" >/dev/null 2>&1 || need="$need $package"
 done
 if [ -n "$need" ]; then
@@ -10,3 +10,6 @@ if [ -n "$need" ]; then
     DEBIAN_FRONTEND=noninteractive apt-get install -y -q --no-install-recommends $need
 fi
 export LANG=ja_JP.UTF-8
+# Windows sign-in through gss-ntlmssp, and the SQL Server stand-in (stubs/SqlServer).
+export NTLM_USER_FILE="$root/stubs/SqlServer/ntlm_user"
+bash "$root/stubs/SqlServer/start.sh"

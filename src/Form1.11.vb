@@ -78,7 +78,7 @@ Partial Public Class Form1
         ' Lets the dialog paint before the blocking SQL calls run.
         Application.DoEvents()
 
-        strXQuery = "TRUNCATE TABLE Kariyusi.MST_OfficeHours " 'クリア
+        strXQuery = "TRUNCATE TABLE Prinorex.MST_OfficeHours " 'クリア
         SQL1cmd = New SqlCommand(strXQuery)
         SQL1cmd.Connection = SQL1cnn
         ' Every existing slot is removed before the new ones are inserted.
@@ -91,9 +91,9 @@ Partial Public Class Form1
         ' stays empty.
         For tWork2 As Integer = t1Str To t2Str Step tWork
 
-            ' oh_time has no leading zero on the hour and oh_span holds minutes since midnight,
-            ' e.g. 615 gives '10:15', 615.
-            strXQuery = "INSERT INTO Kariyusi.MST_OfficeHours (oh_time,oh_span,oh_flg) VALUES ('" & Format(tWork2 \ 60, "0") & ":" & Format(tWork2 Mod 60, "00") & "'," & tWork2 & ",0);"
+            ' oh_time is HH:mm with a leading zero on the hour and oh_span holds minutes since
+            ' midnight, e.g. 555 gives '09:15', 555.
+            strXQuery = "INSERT INTO Prinorex.MST_OfficeHours (oh_time,oh_span,oh_flg) VALUES ('" & Format(tWork2 \ 60, "00") & ":" & Format(tWork2 Mod 60, "00") & "'," & tWork2 & ",0);"
             SQL1cmd = New SqlCommand(strXQuery)
             SQL1cmd.Connection = SQL1cnn
             SQL1cmd.ExecuteNonQuery()

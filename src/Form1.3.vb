@@ -5,7 +5,7 @@ Partial Public Class Form1
     ''' Builds the whole shop database in one pass on SQL0cnn: database, login, user, role, schema,
     ''' then the tables and their reference rows. The order is fixed. The login names the database
     ''' as its default. The user needs the login and the USE. The role and schema need the user, and
-    ''' every table lives in schema Kariyusi. Nothing undoes earlier steps: an exception from any
+    ''' every table lives in schema Prinorex. Nothing undoes earlier steps: an exception from any
     ''' ExecuteNonQuery ends the method there, skips Dialog3.Close and leaves the objects created so
     ''' far on the server. SQL0cnn must be open, and its login must hold rights to create databases
     ''' and logins. ProgressBar1 values are literals from 0 up to 100, and the Value setter throws
@@ -71,8 +71,8 @@ Partial Public Class Form1
         Dialog3.ProgressBar1.Value = 4
         SQL0cmd.Dispose()
         ' A user is created in the current database, so this has to come after the USE. With
-        ' DEFAULT_SCHEMA=dbo, unqualified names from this user resolve to dbo, not to Kariyusi, so
-        ' queries against the tables below need the Kariyusi. prefix.
+        ' DEFAULT_SCHEMA=dbo, unqualified names from this user resolve to dbo, not to Prinorex, so
+        ' queries against the tables below need the Prinorex. prefix.
         strXQuery = "CREATE USER Kariyusi FOR LOGIN NiraiKanai WITH DEFAULT_SCHEMA=dbo"
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
@@ -88,13 +88,13 @@ Partial Public Class Form1
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'SQL実行（スキーマ作成　CREATE SCHEMA Kariyusi AUTHORIZATION Kariyusi）
+        'SQL実行（スキーマ作成　CREATE SCHEMA Prinorex AUTHORIZATION Kariyusi）
         Dialog3.ProgressBar1.Value = 6
         SQL0cmd.Dispose()
         ' CREATE SCHEMA must be the only statement in its batch, which a command of its own
         ' satisfies. AUTHORIZATION makes the user created above the owner, and every CREATE TABLE
         ' below needs this schema to exist.
-        strXQuery = "CREATE SCHEMA Kariyusi AUTHORIZATION Kariyusi "
+        strXQuery = "CREATE SCHEMA Prinorex AUTHORIZATION Kariyusi "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
@@ -106,7 +106,7 @@ Partial Public Class Form1
         ' insert fails. Quoted defaults such as '0' on int columns are converted by SQL Server to
         ' the number 0. Every getdate() default fills only when the column is left out of an
         ' INSERT, and later updates do not refresh it.
-        strXQuery = "CREATE TABLE Kariyusi.MST_Room (rm_cd int NOT NULL PRIMARY KEY,rm_nm varchar(64) NOT NULL default '',rm_sz1 int default '0',rm_sz2 int default '0',rm_update datetime NOT NULL DEFAULT (getdate()),rm_emp_cd int NOT NULL default '0') "
+        strXQuery = "CREATE TABLE Prinorex.MST_Room (rm_cd int NOT NULL PRIMARY KEY,rm_nm varchar(64) NOT NULL default '',rm_sz1 int default '0',rm_sz2 int default '0',rm_update datetime NOT NULL DEFAULT (getdate()),rm_emp_cd int NOT NULL default '0') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
@@ -118,7 +118,7 @@ Partial Public Class Form1
         ' and uri_mb_cd match the widths of rt_cd, op_cd, stf_cd and mb_cd, and only the program
         ' keeps those links. uri_shimei_flg is NOT NULL with no default, so every INSERT into this
         ' table must give it a value.
-        strXQuery = "CREATE TABLE Kariyusi.TRN_SalesDetails (id int NOT NULL PRIMARY KEY IDENTITY,uri_rec_nm int NOT NULL default '0',uri_d datetime default NULL,uri_start datetime default NULL,uri_end datetime default NULL,uri_status int NOT NULL default '0',uri_rt_cd varchar(4) NOT NULL default '',uri_op_cd varchar(4) NOT NULL default '',uri_rm_cd varchar(2) NOT NULL default '',uri_stf_cd varchar(8) NOT NULL default '',uri_encho_cnt int NOT NULL default '0',uri_shimei_flg char(2) NOT NULL,uri_mb_cd varchar(8) NOT NULL default '',uri_mb_nm varchar(64) NOT NULL default '',uri_mb_tel varchar(24) NOT NULL default '',uri_mb_cel varchar(24) NOT NULL default '',uri_ld_cd varchar(8) NOT NULL default '',uri_Accounting_flg char(1) NOT NULL default '1',uri_u_encho int default '0',uri_u_shimei int default '0',uri_u_course int default '0',uri_u_kingaku int default '0',uri_g_encho int default '0',uri_g_shimei int default '0',uri_g_course int default '0',uri_g_kingaku int default '0',uri_del_flg char(1) NOT NULL default '',uri_create datetime default NULL,uri_update datetime NOT NULL DEFAULT (getdate()),uri_emp_cd int NOT NULL default '0') "
+        strXQuery = "CREATE TABLE Prinorex.TRN_SalesDetails (id int NOT NULL PRIMARY KEY IDENTITY,uri_rec_nm int NOT NULL default '0',uri_d datetime default NULL,uri_start datetime default NULL,uri_end datetime default NULL,uri_status int NOT NULL default '0',uri_rt_cd varchar(4) NOT NULL default '',uri_op_cd varchar(4) NOT NULL default '',uri_rm_cd varchar(2) NOT NULL default '',uri_stf_cd varchar(8) NOT NULL default '',uri_encho_cnt int NOT NULL default '0',uri_shimei_flg char(2) NOT NULL,uri_mb_cd varchar(8) NOT NULL default '',uri_mb_nm varchar(64) NOT NULL default '',uri_mb_tel varchar(24) NOT NULL default '',uri_mb_cel varchar(24) NOT NULL default '',uri_ld_cd varchar(8) NOT NULL default '',uri_Accounting_flg char(1) NOT NULL default '1',uri_u_encho int default '0',uri_u_shimei int default '0',uri_u_course int default '0',uri_u_kingaku int default '0',uri_g_encho int default '0',uri_g_shimei int default '0',uri_g_course int default '0',uri_g_kingaku int default '0',uri_del_flg char(1) NOT NULL default '',uri_create datetime default NULL,uri_update datetime NOT NULL DEFAULT (getdate()),uri_emp_cd int NOT NULL default '0') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
@@ -129,17 +129,17 @@ Partial Public Class Form1
         ' Only id is unique here; rt_cd carries no unique constraint, so duplicate course codes
         ' are accepted. Every column except id, rt_del_flg and rt_update is NOT NULL without a
         ' default and must be given on insert.
-        strXQuery = "CREATE TABLE Kariyusi.MST_Course (id int NOT NULL PRIMARY KEY IDENTITY,rt_cd varchar(4) NOT NULL,rt_nm varchar(64) NOT NULL,rt_time int NOT NULL,rt_kingaku int NOT NULL,rt_rieki int NOT NULL,rt_del_flg char(1) NOT NULL default '',rt_update datetime NOT NULL DEFAULT (getdate()),rt_emp_cd int NOT NULL) "
+        strXQuery = "CREATE TABLE Prinorex.MST_Course (id int NOT NULL PRIMARY KEY IDENTITY,rt_cd varchar(4) NOT NULL,rt_nm varchar(64) NOT NULL,rt_time int NOT NULL,rt_kingaku int NOT NULL,rt_rieki int NOT NULL,rt_del_flg char(1) NOT NULL default '',rt_update datetime NOT NULL DEFAULT (getdate()),rt_emp_cd int NOT NULL) "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        '休憩入力 insert into Kariyusi.MST_Course (rt_cd,rt_nm,rt_time,rt_kingaku,rt_rieki,rt_del_flg,rt_emp_cd) values ('0000','休憩',30,0,0,'0',0)
+        '休憩入力 insert into Prinorex.MST_Course (rt_cd,rt_nm,rt_time,rt_kingaku,rt_rieki,rt_del_flg,rt_emp_cd) values ('0000','休憩',30,0,0,'0',0)
         Dialog3.ProgressBar1.Value = 10
         SQL0cmd.Dispose()
         ' On the freshly created table this break row takes id 1. It gives a value for every
         ' column that has no default, including rt_emp_cd.
-        strXQuery = "insert into Kariyusi.MST_Course (rt_cd,rt_nm,rt_time,rt_kingaku,rt_rieki,rt_del_flg,rt_emp_cd) values ('0000','休憩',30,0,0,'0',0) "
+        strXQuery = "insert into Prinorex.MST_Course (rt_cd,rt_nm,rt_time,rt_kingaku,rt_rieki,rt_del_flg,rt_emp_cd) values ('0000','休憩',30,0,0,'0',0) "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
@@ -149,7 +149,7 @@ Partial Public Class Form1
         SQL0cmd.Dispose()
         ' Same shape as MST_Course with op_ prefixes; op_cd has no unique constraint either, and
         ' the same columns must be given on insert.
-        strXQuery = "CREATE TABLE Kariyusi.MST_Option (id int NOT NULL PRIMARY KEY IDENTITY,op_cd varchar(4) NOT NULL,op_nm varchar(64) NOT NULL,op_time int NOT NULL,op_kingaku int NOT NULL,op_rieki int NOT NULL,op_del_flg char(1) NOT NULL default '',op_update datetime NOT NULL DEFAULT (getdate()),op_emp_cd int NOT NULL) "
+        strXQuery = "CREATE TABLE Prinorex.MST_Option (id int NOT NULL PRIMARY KEY IDENTITY,op_cd varchar(4) NOT NULL,op_nm varchar(64) NOT NULL,op_time int NOT NULL,op_kingaku int NOT NULL,op_rieki int NOT NULL,op_del_flg char(1) NOT NULL default '',op_update datetime NOT NULL DEFAULT (getdate()),op_emp_cd int NOT NULL) "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
@@ -159,7 +159,7 @@ Partial Public Class Form1
         SQL0cmd.Dispose()
         ' oh_cd is an IDENTITY key, so the server numbers rows in insert order starting at 1, and
         ' callers cannot choose the code.
-        strXQuery = "CREATE TABLE Kariyusi.MST_OfficeHours (oh_cd int NOT NULL PRIMARY KEY IDENTITY,oh_time varchar(8) NOT NULL default '',oh_span int NOT NULL default '0',oh_flg int NOT NULL default '0') "
+        strXQuery = "CREATE TABLE Prinorex.MST_OfficeHours (oh_cd int NOT NULL PRIMARY KEY IDENTITY,oh_time varchar(8) NOT NULL default '',oh_span int NOT NULL default '0',oh_flg int NOT NULL default '0') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
@@ -169,7 +169,7 @@ Partial Public Class Form1
         SQL0cmd.Dispose()
         ' The late, earlier and absence flags default to '0', while sft_del_flg defaults to ''.
         ' Code that tests the delete flag sees '' on rows inserted without it.
-        strXQuery = "CREATE TABLE Kariyusi.TRN_ShiftHours (id int NOT NULL PRIMARY KEY IDENTITY,sft_dsp_idx int default NULL,sft_work_d datetime default NULL,sft_start datetime default NULL,sft_end datetime default NULL,sft_shukin datetime default NULL,sft_taikin datetime default NULL,sft_stf_cd varchar(8) NOT NULL default '',sft_sfg_cd varchar(4) default NULL,sft_late_flg char(1) NOT NULL default '0',sft_earlier_flg char(1) NOT NULL default '0',sft_absence_flg char(1) NOT NULL default '0',sft_del_flg char(1) NOT NULL default '',sft_honshi_cnt int NOT NULL default '0',sft_netshi_cnt int NOT NULL default '0',sft_update datetime NOT NULL DEFAULT (getdate()),sft_emp_cd int NOT NULL default '0') "
+        strXQuery = "CREATE TABLE Prinorex.TRN_ShiftHours (id int NOT NULL PRIMARY KEY IDENTITY,sft_dsp_idx int default NULL,sft_work_d datetime default NULL,sft_start datetime default NULL,sft_end datetime default NULL,sft_shukin datetime default NULL,sft_taikin datetime default NULL,sft_stf_cd varchar(8) NOT NULL default '',sft_sfg_cd varchar(4) default NULL,sft_late_flg char(1) NOT NULL default '0',sft_earlier_flg char(1) NOT NULL default '0',sft_absence_flg char(1) NOT NULL default '0',sft_del_flg char(1) NOT NULL default '',sft_honshi_cnt int NOT NULL default '0',sft_netshi_cnt int NOT NULL default '0',sft_update datetime NOT NULL DEFAULT (getdate()),sft_emp_cd int NOT NULL default '0') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
@@ -180,7 +180,7 @@ Partial Public Class Form1
         ' stf_del_flg defaults to '0' here, while the delete flags in TRN_SalesDetails,
         ' TBL_Visitor and the course and option tables default to ''. stf_pr and stf_comment are
         ' text columns, NOT NULL with default ''.
-        strXQuery = "CREATE TABLE Kariyusi.TBL_Staff (id int NOT NULL PRIMARY KEY IDENTITY,stf_cd varchar(8) NOT NULL default '',stf_name varchar(64) NOT NULL default '',stf_furigana varchar(64) NOT NULL default '',stf_nickname varchar(64) NOT NULL default '',stf_address varchar(128) NOT NULL default '',stf_zipcode varchar(8) NOT NULL default '',stf_tel varchar(24) NOT NULL default '',stf_cel varchar(24) NOT NULL default '',stf_birthday datetime default NULL,stf_entering datetime default NULL,stf_registration datetime default NULL,stf_prefecture varchar(24) NOT NULL default '',stf_license varchar(32) NOT NULL default '',stf_height int default 0,stf_weight int default 0,stf_bust int default 0,stf_waist int default 0,stf_hip int default 0,stf_cup char(1) NOT NULL default '',stf_img_file varchar(256) NOT NULL default '',stf_pass varchar(24) NOT NULL default '',stf_start_time varchar(5) NOT NULL default '',stf_end_time varchar(5) NOT NULL default '',stf_pr text NOT NULL default '',stf_comment text NOT NULL default '',stf_web_flg char(1) NOT NULL default '0',stf_del_flg char(1) NOT NULL default '0',stf_update datetime NOT NULL DEFAULT (getdate()),stf_emp_cd int NOT NULL default 0) "
+        strXQuery = "CREATE TABLE Prinorex.TBL_Staff (id int NOT NULL PRIMARY KEY IDENTITY,stf_cd varchar(8) NOT NULL default '',stf_name varchar(64) NOT NULL default '',stf_furigana varchar(64) NOT NULL default '',stf_nickname varchar(64) NOT NULL default '',stf_address varchar(128) NOT NULL default '',stf_zipcode varchar(8) NOT NULL default '',stf_tel varchar(24) NOT NULL default '',stf_cel varchar(24) NOT NULL default '',stf_birthday datetime default NULL,stf_entering datetime default NULL,stf_registration datetime default NULL,stf_prefecture varchar(24) NOT NULL default '',stf_license varchar(32) NOT NULL default '',stf_height int default 0,stf_weight int default 0,stf_bust int default 0,stf_waist int default 0,stf_hip int default 0,stf_cup char(1) NOT NULL default '',stf_img_file varchar(256) NOT NULL default '',stf_pass varchar(24) NOT NULL default '',stf_start_time varchar(5) NOT NULL default '',stf_end_time varchar(5) NOT NULL default '',stf_pr text NOT NULL default '',stf_comment text NOT NULL default '',stf_web_flg char(1) NOT NULL default '0',stf_del_flg char(1) NOT NULL default '0',stf_update datetime NOT NULL DEFAULT (getdate()),stf_emp_cd int NOT NULL default 0) "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
@@ -191,394 +191,394 @@ Partial Public Class Form1
         ' ar_cd is varchar(2), the same width as TBL_Visitor.mb_area, so area codes must stay two
         ' characters. Because it is the primary key, running any of the inserts below a second
         ' time fails with a duplicate key.
-        strXQuery = "CREATE TABLE Kariyusi.MST_Area (ar_cd varchar(2) NOT NULL PRIMARY KEY,ar_nm varchar(64) NOT NULL default '') "
+        strXQuery = "CREATE TABLE Prinorex.MST_Area (ar_cd varchar(2) NOT NULL PRIMARY KEY,ar_nm varchar(64) NOT NULL default '') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('01','北海道')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('01','北海道')
         Dialog3.ProgressBar1.Value = 16
         SQL0cmd.Dispose()
         ' Rows go in as 01 to 47, then 99. Each insert moves the progress value up by one, so
         ' adding or removing a row shifts every later value.
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('01','北海道') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('01','北海道') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('02','青森県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('02','青森県')
         Dialog3.ProgressBar1.Value = 17
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('02','青森県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('02','青森県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('03','岩手県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('03','岩手県')
         Dialog3.ProgressBar1.Value = 18
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('03','岩手県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('03','岩手県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('04','宮城県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('04','宮城県')
         Dialog3.ProgressBar1.Value = 19
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('04','宮城県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('04','宮城県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('05','秋田県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('05','秋田県')
         Dialog3.ProgressBar1.Value = 20
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('05','秋田県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('05','秋田県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('06','山形県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('06','山形県')
         Dialog3.ProgressBar1.Value = 21
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('06','山形県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('06','山形県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('07','福島県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('07','福島県')
         Dialog3.ProgressBar1.Value = 22
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('07','福島県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('07','福島県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('08','東京都')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('08','東京都')
         Dialog3.ProgressBar1.Value = 23
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('08','東京都') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('08','東京都') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('09','神奈川県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('09','神奈川県')
         Dialog3.ProgressBar1.Value = 24
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('09','神奈川県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('09','神奈川県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('10','埼玉県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('10','埼玉県')
         Dialog3.ProgressBar1.Value = 25
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('10','埼玉県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('10','埼玉県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('11','千葉県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('11','千葉県')
         Dialog3.ProgressBar1.Value = 26
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('11','千葉県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('11','千葉県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('12','茨城県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('12','茨城県')
         Dialog3.ProgressBar1.Value = 27
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('12','茨城県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('12','茨城県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('13','栃木県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('13','栃木県')
         Dialog3.ProgressBar1.Value = 28
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('13','栃木県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('13','栃木県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('14','群馬県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('14','群馬県')
         Dialog3.ProgressBar1.Value = 29
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('14','群馬県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('14','群馬県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('15','山梨県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('15','山梨県')
         Dialog3.ProgressBar1.Value = 30
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('15','山梨県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('15','山梨県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('16','新潟県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('16','新潟県')
         Dialog3.ProgressBar1.Value = 31
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('16','新潟県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('16','新潟県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('17','長野県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('17','長野県')
         Dialog3.ProgressBar1.Value = 32
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('17','長野県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('17','長野県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('18','富山県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('18','富山県')
         Dialog3.ProgressBar1.Value = 33
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('18','富山県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('18','富山県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('19','石川県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('19','石川県')
         Dialog3.ProgressBar1.Value = 34
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('19','石川県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('19','石川県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('20','福井県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('20','福井県')
         Dialog3.ProgressBar1.Value = 35
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('20','福井県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('20','福井県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('21','愛知県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('21','愛知県')
         Dialog3.ProgressBar1.Value = 36
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('21','愛知県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('21','愛知県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('22','岐阜県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('22','岐阜県')
         Dialog3.ProgressBar1.Value = 37
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('22','岐阜県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('22','岐阜県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('23','静岡県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('23','静岡県')
         Dialog3.ProgressBar1.Value = 38
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('23','静岡県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('23','静岡県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('24','三重県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('24','三重県')
         Dialog3.ProgressBar1.Value = 39
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('24','三重県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('24','三重県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('25','大阪府')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('25','大阪府')
         Dialog3.ProgressBar1.Value = 40
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('25','大阪府') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('25','大阪府') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('26','兵庫県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('26','兵庫県')
         Dialog3.ProgressBar1.Value = 41
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('26','兵庫県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('26','兵庫県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('27','京都府')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('27','京都府')
         Dialog3.ProgressBar1.Value = 42
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('27','京都府') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('27','京都府') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('28','滋賀県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('28','滋賀県')
         Dialog3.ProgressBar1.Value = 43
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('28','滋賀県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('28','滋賀県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('29','奈良県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('29','奈良県')
         Dialog3.ProgressBar1.Value = 44
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('29','奈良県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('29','奈良県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('30','和歌山県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('30','和歌山県')
         Dialog3.ProgressBar1.Value = 45
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('30','和歌山県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('30','和歌山県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('31','鳥取県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('31','鳥取県')
         Dialog3.ProgressBar1.Value = 46
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('31','鳥取県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('31','鳥取県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('32','島根県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('32','島根県')
         Dialog3.ProgressBar1.Value = 47
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('32','島根県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('32','島根県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('33','岡山県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('33','岡山県')
         Dialog3.ProgressBar1.Value = 48
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('33','岡山県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('33','岡山県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('34','広島県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('34','広島県')
         Dialog3.ProgressBar1.Value = 49
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('34','広島県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('34','広島県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('35','山口県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('35','山口県')
         Dialog3.ProgressBar1.Value = 50
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('35','山口県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('35','山口県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('36','徳島県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('36','徳島県')
         Dialog3.ProgressBar1.Value = 51
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('36','徳島県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('36','徳島県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('37','香川県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('37','香川県')
         Dialog3.ProgressBar1.Value = 52
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('37','香川県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('37','香川県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('38','愛媛県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('38','愛媛県')
         Dialog3.ProgressBar1.Value = 53
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('38','愛媛県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('38','愛媛県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('39','高知県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('39','高知県')
         Dialog3.ProgressBar1.Value = 54
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('39','高知県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('39','高知県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('40','福岡県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('40','福岡県')
         Dialog3.ProgressBar1.Value = 55
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('40','福岡県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('40','福岡県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('41','佐賀県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('41','佐賀県')
         Dialog3.ProgressBar1.Value = 56
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('41','佐賀県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('41','佐賀県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('42','長崎県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('42','長崎県')
         Dialog3.ProgressBar1.Value = 57
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('42','長崎県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('42','長崎県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('43','熊本県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('43','熊本県')
         Dialog3.ProgressBar1.Value = 58
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('43','熊本県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('43','熊本県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('44','大分県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('44','大分県')
         Dialog3.ProgressBar1.Value = 59
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('44','大分県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('44','大分県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('45','宮崎県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('45','宮崎県')
         Dialog3.ProgressBar1.Value = 60
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('45','宮崎県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('45','宮崎県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('46','鹿児島県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('46','鹿児島県')
         Dialog3.ProgressBar1.Value = 61
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('46','鹿児島県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('46','鹿児島県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('47','沖縄県')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('47','沖縄県')
         Dialog3.ProgressBar1.Value = 62
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('47','沖縄県') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('47','沖縄県') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('99','その他')
+        'データ登録  INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('99','その他')
         Dialog3.ProgressBar1.Value = 63
         SQL0cmd.Dispose()
         ' '99' is the catch-all code. The hair, skin and allergy lists below use '99' the same
         ' way, for an unknown value.
-        strXQuery = "INSERT INTO Kariyusi.MST_Area (ar_cd,ar_nm) VALUES ('99','その他') "
+        strXQuery = "INSERT INTO Prinorex.MST_Area (ar_cd,ar_nm) VALUES ('99','その他') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
@@ -587,79 +587,79 @@ Partial Public Class Form1
         Dialog3.ProgressBar1.Value = 64
         SQL0cmd.Dispose()
         ' hr_cd is two characters to match TBL_Visitor.mb_hair.
-        strXQuery = "CREATE TABLE Kariyusi.MST_Hair (hr_cd varchar(2) NOT NULL PRIMARY KEY,hr_nm varchar(64) NOT NULL default '') "
+        strXQuery = "CREATE TABLE Prinorex.MST_Hair (hr_cd varchar(2) NOT NULL PRIMARY KEY,hr_nm varchar(64) NOT NULL default '') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('01','硬い髪・ダメージ')
+        'データ登録  INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('01','硬い髪・ダメージ')
         Dialog3.ProgressBar1.Value = 65
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('01','硬い髪・ダメージ') "
+        strXQuery = "INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('01','硬い髪・ダメージ') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
-        'データ登録  INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('02','硬い髪・ぱさつきクセ毛')
+        'データ登録  INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('02','硬い髪・ぱさつきクセ毛')
         Dialog3.ProgressBar1.Value = 66
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('02','硬い髪・ぱさつきクセ毛') "
+        strXQuery = "INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('02','硬い髪・ぱさつきクセ毛') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
-        'データ登録  INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('03','硬い髪・普通')
+        'データ登録  INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('03','硬い髪・普通')
         Dialog3.ProgressBar1.Value = 67
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('03','硬い髪・普通') "
+        strXQuery = "INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('03','硬い髪・普通') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
-        'データ登録  INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('04','普通髪・ダメージ')
+        'データ登録  INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('04','普通髪・ダメージ')
         Dialog3.ProgressBar1.Value = 68
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('04','普通髪・ダメージ') "
+        strXQuery = "INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('04','普通髪・ダメージ') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
-        'データ登録  INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('05','普通髪・ぱさつきクセ毛')
+        'データ登録  INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('05','普通髪・ぱさつきクセ毛')
         Dialog3.ProgressBar1.Value = 69
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('05','普通髪・ぱさつきクセ毛') "
+        strXQuery = "INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('05','普通髪・ぱさつきクセ毛') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
-        'データ登録  INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('06','普通髪・普通')
+        'データ登録  INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('06','普通髪・普通')
         Dialog3.ProgressBar1.Value = 70
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('06','普通髪・普通') "
+        strXQuery = "INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('06','普通髪・普通') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
-        'データ登録  INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('07','軟らかい髪・ダメージ')
+        'データ登録  INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('07','軟らかい髪・ダメージ')
         Dialog3.ProgressBar1.Value = 71
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('07','軟らかい髪・ダメージ') "
+        strXQuery = "INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('07','軟らかい髪・ダメージ') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
-        'データ登録  INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('08','軟らかい髪・ぱさつきクセ毛')
+        'データ登録  INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('08','軟らかい髪・ぱさつきクセ毛')
         Dialog3.ProgressBar1.Value = 72
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('08','軟らかい髪・ぱさつきクセ毛') "
+        strXQuery = "INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('08','軟らかい髪・ぱさつきクセ毛') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
-        'データ登録  INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('09','軟らかい髪・普通')
+        'データ登録  INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('09','軟らかい髪・普通')
         Dialog3.ProgressBar1.Value = 73
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('09','軟らかい髪・普通') "
+        strXQuery = "INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('09','軟らかい髪・普通') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('99','不明')
+        'データ登録  INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('99','不明')
         Dialog3.ProgressBar1.Value = 74
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Hair (hr_cd,hr_nm) VALUES ('99','不明') "
+        strXQuery = "INSERT INTO Prinorex.MST_Hair (hr_cd,hr_nm) VALUES ('99','不明') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
@@ -668,50 +668,50 @@ Partial Public Class Form1
         Dialog3.ProgressBar1.Value = 75
         SQL0cmd.Dispose()
         ' sk_cd is two characters to match TBL_Visitor.mb_skin.
-        strXQuery = "CREATE TABLE Kariyusi.MST_Skin (sk_cd varchar(2) NOT NULL PRIMARY KEY,sk_nm varchar(64) NOT NULL default '') "
+        strXQuery = "CREATE TABLE Prinorex.MST_Skin (sk_cd varchar(2) NOT NULL PRIMARY KEY,sk_nm varchar(64) NOT NULL default '') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
-        'データ登録  INSERT INTO Kariyusi.MST_Skin (sk_cd,sk_nm) VALUES ('01','普通肌')
+        'データ登録  INSERT INTO Prinorex.MST_Skin (sk_cd,sk_nm) VALUES ('01','普通肌')
         Dialog3.ProgressBar1.Value = 76
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Skin (sk_cd,sk_nm) VALUES ('01','普通肌') "
+        strXQuery = "INSERT INTO Prinorex.MST_Skin (sk_cd,sk_nm) VALUES ('01','普通肌') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
-        'データ登録  INSERT INTO Kariyusi.MST_Skin (sk_cd,sk_nm) VALUES ('02','乾燥肌')
+        'データ登録  INSERT INTO Prinorex.MST_Skin (sk_cd,sk_nm) VALUES ('02','乾燥肌')
         Dialog3.ProgressBar1.Value = 77
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Skin (sk_cd,sk_nm) VALUES ('02','乾燥肌') "
+        strXQuery = "INSERT INTO Prinorex.MST_Skin (sk_cd,sk_nm) VALUES ('02','乾燥肌') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
-        'データ登録  INSERT INTO Kariyusi.MST_Skin (sk_cd,sk_nm) VALUES ('03','脂性肌')
+        'データ登録  INSERT INTO Prinorex.MST_Skin (sk_cd,sk_nm) VALUES ('03','脂性肌')
         Dialog3.ProgressBar1.Value = 78
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Skin (sk_cd,sk_nm) VALUES ('03','脂性肌') "
+        strXQuery = "INSERT INTO Prinorex.MST_Skin (sk_cd,sk_nm) VALUES ('03','脂性肌') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
-        'データ登録  INSERT INTO Kariyusi.MST_Skin (sk_cd,sk_nm) VALUES ('04','混合肌')
+        'データ登録  INSERT INTO Prinorex.MST_Skin (sk_cd,sk_nm) VALUES ('04','混合肌')
         Dialog3.ProgressBar1.Value = 79
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Skin (sk_cd,sk_nm) VALUES ('04','混合肌') "
+        strXQuery = "INSERT INTO Prinorex.MST_Skin (sk_cd,sk_nm) VALUES ('04','混合肌') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
-        'データ登録  INSERT INTO Kariyusi.MST_Skin (sk_cd,sk_nm) VALUES ('05','敏感肌')
+        'データ登録  INSERT INTO Prinorex.MST_Skin (sk_cd,sk_nm) VALUES ('05','敏感肌')
         Dialog3.ProgressBar1.Value = 80
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Skin (sk_cd,sk_nm) VALUES ('05','敏感肌') "
+        strXQuery = "INSERT INTO Prinorex.MST_Skin (sk_cd,sk_nm) VALUES ('05','敏感肌') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
 
-        'データ登録  INSERT INTO Kariyusi.MST_Skin (sk_cd,sk_nm) VALUES ('99','不明')
+        'データ登録  INSERT INTO Prinorex.MST_Skin (sk_cd,sk_nm) VALUES ('99','不明')
         Dialog3.ProgressBar1.Value = 81
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Skin (sk_cd,sk_nm) VALUES ('99','不明') "
+        strXQuery = "INSERT INTO Prinorex.MST_Skin (sk_cd,sk_nm) VALUES ('99','不明') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
@@ -720,28 +720,28 @@ Partial Public Class Form1
         Dialog3.ProgressBar1.Value = 82
         SQL0cmd.Dispose()
         ' al_cd is two characters to match TBL_Visitor.mb_allergy.
-        strXQuery = "CREATE TABLE Kariyusi.MST_Allergy (al_cd varchar(2) NOT NULL PRIMARY KEY,al_nm varchar(64) NOT NULL default '') "
+        strXQuery = "CREATE TABLE Prinorex.MST_Allergy (al_cd varchar(2) NOT NULL PRIMARY KEY,al_nm varchar(64) NOT NULL default '') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
-        'データ登録  INSERT INTO Kariyusi.MST_Allergy (al_cd,al_nm) VALUES ('01','なし')
+        'データ登録  INSERT INTO Prinorex.MST_Allergy (al_cd,al_nm) VALUES ('01','なし')
         Dialog3.ProgressBar1.Value = 83
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Allergy (al_cd,al_nm) VALUES ('01','なし') "
+        strXQuery = "INSERT INTO Prinorex.MST_Allergy (al_cd,al_nm) VALUES ('01','なし') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
-        'データ登録  INSERT INTO Kariyusi.MST_Allergy (al_cd,al_nm) VALUES ('02','あり')
+        'データ登録  INSERT INTO Prinorex.MST_Allergy (al_cd,al_nm) VALUES ('02','あり')
         Dialog3.ProgressBar1.Value = 84
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Allergy (al_cd,al_nm) VALUES ('02','あり') "
+        strXQuery = "INSERT INTO Prinorex.MST_Allergy (al_cd,al_nm) VALUES ('02','あり') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
-        'データ登録  INSERT INTO Kariyusi.MST_Allergy (al_cd,al_nm) VALUES ('99','不明')
+        'データ登録  INSERT INTO Prinorex.MST_Allergy (al_cd,al_nm) VALUES ('99','不明')
         Dialog3.ProgressBar1.Value = 85
         SQL0cmd.Dispose()
-        strXQuery = "INSERT INTO Kariyusi.MST_Allergy (al_cd,al_nm) VALUES ('99','不明') "
+        strXQuery = "INSERT INTO Prinorex.MST_Allergy (al_cd,al_nm) VALUES ('99','不明') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
@@ -753,7 +753,7 @@ Partial Public Class Form1
         ' Unlike the staff table, most visitor columns allow NULL and default to it, so code
         ' reading them has to handle DBNull. mb_cd is NOT NULL but not unique. mb_notice and
         ' mb_history are text columns with no default.
-        strXQuery = "CREATE TABLE Kariyusi.TBL_Visitor (id int NOT NULL PRIMARY KEY IDENTITY,mb_cd varchar(8) NOT NULL default '',mb_name varchar(64) default NULL,mb_furigana varchar(64) default NULL,mb_zipcode varchar(8) default NULL,mb_address1 varchar(128) default NULL,mb_address2 varchar(128) default NULL,mb_area varchar(2) default NULL,mb_sex varchar(2) default NULL,mb_birthday datetime default NULL,mb_tel varchar(24) default NULL,mb_cel varchar(24) default NULL,mb_mail varchar(128) default NULL,mb_hair varchar(2) default NULL,mb_skin varchar(2) default NULL,mb_allergy varchar(2) default NULL,mb_notice text,mb_history text,mb_acc_point int default NULL,mb_dig_point int default NULL,mb_pass varchar(24) default NULL,mb_refusal char(1) default '0',mb_del_flg char(1) NOT NULL default '',mb_update datetime NOT NULL DEFAULT (getdate()),mb_emp_cd int NOT NULL default '0') "
+        strXQuery = "CREATE TABLE Prinorex.TBL_Visitor (id int NOT NULL PRIMARY KEY IDENTITY,mb_cd varchar(8) NOT NULL default '',mb_name varchar(64) default NULL,mb_furigana varchar(64) default NULL,mb_zipcode varchar(8) default NULL,mb_address1 varchar(128) default NULL,mb_address2 varchar(128) default NULL,mb_area varchar(2) default NULL,mb_sex varchar(2) default NULL,mb_birthday datetime default NULL,mb_tel varchar(24) default NULL,mb_cel varchar(24) default NULL,mb_mail varchar(128) default NULL,mb_hair varchar(2) default NULL,mb_skin varchar(2) default NULL,mb_allergy varchar(2) default NULL,mb_notice text,mb_history text,mb_acc_point int default NULL,mb_dig_point int default NULL,mb_pass varchar(24) default NULL,mb_refusal char(1) default '0',mb_del_flg char(1) NOT NULL default '',mb_update datetime NOT NULL DEFAULT (getdate()),mb_emp_cd int NOT NULL default '0') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
@@ -763,7 +763,7 @@ Partial Public Class Form1
         SQL0cmd.Dispose()
         ' mbh_comment is NOT NULL with no default, so every insert must supply it. mbh_mb_cd and
         ' mbh_stf_cd are eight characters, like mb_cd and stf_cd.
-        strXQuery = "CREATE TABLE Kariyusi.TRN_VisitorHistory (id int NOT NULL PRIMARY KEY IDENTITY,mbh_mb_cd varchar(8) NOT NULL default '',mbh_stf_cd varchar(8) NOT NULL default '',mbh_d datetime default NULL,mbh_comment text NOT NULL,mbh_value_flg char(1) default NULL,mbh_del_flg char(1) default '0',mbh_update datetime NOT NULL DEFAULT (getdate()),mbh_emp_cd int NOT NULL default '0') "
+        strXQuery = "CREATE TABLE Prinorex.TRN_VisitorHistory (id int NOT NULL PRIMARY KEY IDENTITY,mbh_mb_cd varchar(8) NOT NULL default '',mbh_stf_cd varchar(8) NOT NULL default '',mbh_d datetime default NULL,mbh_comment text NOT NULL,mbh_value_flg char(1) default NULL,mbh_del_flg char(1) default '0',mbh_update datetime NOT NULL DEFAULT (getdate()),mbh_emp_cd int NOT NULL default '0') "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
@@ -773,7 +773,7 @@ Partial Public Class Form1
         SQL0cmd.Dispose()
         ' No row is inserted here, so the table starts empty. sp_emp_cd is NOT NULL with no
         ' default, so the first save of shop details has to supply it.
-        strXQuery = "CREATE TABLE Kariyusi.MST_ShopStatus (id int NOT NULL PRIMARY KEY IDENTITY,sp_name varchar(128) default NULL,sp_zipcode varchar(8) default NULL,sp_address varchar(128) default NULL,sp_tel varchar(24) default NULL,sp_open varchar(5) default NULL,sp_close varchar(5) default NULL,sp_key_num varchar(64) default NULL,sp_update datetime NOT NULL DEFAULT (getdate()),sp_emp_cd int NOT NULL) "
+        strXQuery = "CREATE TABLE Prinorex.MST_ShopStatus (id int NOT NULL PRIMARY KEY IDENTITY,sp_name varchar(128) default NULL,sp_zipcode varchar(8) default NULL,sp_address varchar(128) default NULL,sp_tel varchar(24) default NULL,sp_open varchar(5) default NULL,sp_close varchar(5) default NULL,sp_key_num varchar(64) default NULL,sp_update datetime NOT NULL DEFAULT (getdate()),sp_emp_cd int NOT NULL) "
         SQL0cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL0cmd.Connection = SQL0cnn
         SQL0cmd.ExecuteNonQuery()
