@@ -1,5 +1,6 @@
 #!/usr/bin/env bash
 # Installs what is missing, builds the program and its tests, and runs the tests under Xvfb.
+# Arguments go to the xunit runner, e.g. -class Beauty_Parlor.Tests.BoardTests
 set -e
 source "$(dirname "$0")/setup.sh"
 cd "$root"
@@ -7,7 +8,7 @@ dotnet build tests/BeautyParlor.Tests/BeautyParlor.Tests.vbproj -v q -nologo
 runner=$(find ~/.nuget/packages/xunit.runner.console/2.9.3/tools/net48 -name xunit.console.exe)
 set +e
 xvfb-run -a -s "-screen 0 1600x1200x24" mono "$runner" \
-    tests/BeautyParlor.Tests/bin/Debug/net48/BeautyParlor.Tests.dll -parallel none -noshadow | tee /tmp/beautyparlor-tests.log
+    tests/BeautyParlor.Tests/bin/Debug/net48/BeautyParlor.Tests.dll -parallel none -noshadow "$@" | tee /tmp/beautyparlor-tests.log
 status=${PIPESTATUS[0]}
 summary=$(grep -a "Total:" /tmp/beautyparlor-tests.log | tail -n 1)
 total=$(echo "$summary" | sed -n 's/.*Total: \([0-9]*\).*/\1/p')

@@ -258,7 +258,7 @@ Partial Public Class Form1
                 Else
                     e.Graphics.DrawString(SQL1rdr.GetValue(SQL1rdr.GetOrdinal("op_nm")), prnFont2, Brushes.Black, x + 0, y + (counter + 4) * 18)
                     kingaku = SQL1rdr.GetValue(SQL1rdr.GetOrdinal("op_kingaku"))
-                    strXQuery = "select count(*) from Prinorex.TRN_SalesDetails where uri_d = @uri_d and uri_shimei_flg = @cd and uri_del_flg = 0 "
+                    strXQuery = "select count(*) from Prinorex.TRN_SalesDetails where uri_d = @uri_d and uri_op_cd = @cd and uri_del_flg = 0 "
                     cd = SQL1rdr.GetValue(SQL1rdr.GetOrdinal("op_cd")).ToString
                 End If
                 ' The course or option reader stays open on SQL1cnn between pages, so the count

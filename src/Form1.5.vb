@@ -495,13 +495,13 @@ Partial Public Class Form1
 
                                 ' For a booking that is not cancelled, the upper row of the second
                                 ' covered slot is overwritten with the option name looked up by
-                                ' uri_shimei_flg.
+                                ' uri_op_cd.
                                 If SQL3rdr.GetValue(SQL3rdr.GetOrdinal("uri_status")) <> -1 And e = c + 1 Then
                                     '                                   キャンセルではない
                                     strXQuery = "select op_nm from Prinorex.MST_Option where op_cd = @op_cd"
                                     SQL2cmd = New SqlCommand(strXQuery)
                                     SQL2cmd.Connection = SQL2cnn
-                                    SQL2cmd.Parameters.AddWithValue("@op_cd", SQL3rdr.GetValue(SQL3rdr.GetOrdinal("uri_shimei_flg")))
+                                    SQL2cmd.Parameters.AddWithValue("@op_cd", SQL3rdr.GetValue(SQL3rdr.GetOrdinal("uri_op_cd")))
                                     SQL2rdr = SQL2cmd.ExecuteReader()
                                     If SQL2rdr.Read Then
                                         '２行めに部屋名を表示

@@ -142,12 +142,12 @@ Partial Public Class Form1
                                         ' ForwardDate. The new staff is the clicked row's staff.
                                         DetUriStart = FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & DataGridView2.Rows(0).Cells(sender.SelectedCells(ii).ColumnIndex).Value
 
-                                        ' Route code "000" keeps the stored length, end minus
+                                        ' Route code "0000" keeps the stored length, end minus
                                         ' start in whole minutes. Any other code is re-timed from
                                         ' the master tables as course rt_time plus option op_time,
                                         ' and a missing master row adds 0. Example: course 60 plus
                                         ' option 15 gives 75, so a move to 11:00 ends at 12:15.
-                                        If DetRtCd = "000" Then
+                                        If DetRtCd = "0000" Then
                                             ' ParseExact needs uri_start and uri_end to come back
                                             ' as text in yyyy/MM/dd HH:mm:ss form.
                                             proc_tm = DateDiff(DateInterval.Minute, DateTime.ParseExact(SPrmStartDateTime, "yyyy/MM/dd HH:mm:ss", Nothing), DateTime.ParseExact(SPrmEndDateTime, "yyyy/MM/dd HH:mm:ss", Nothing))
@@ -322,7 +322,7 @@ Partial Public Class Form1
                                             SQL2rdr.Close()
                                             SQL2cmd.Dispose()
 
-                                            If DetRtCd = "000" Then
+                                            If DetRtCd = "0000" Then
                                                 proc_tm = DateDiff(DateInterval.Minute, DateTime.ParseExact(SPrmStartDateTime, "yyyy/MM/dd HH:mm:ss", Nothing), DateTime.ParseExact(SPrmEndDateTime, "yyyy/MM/dd HH:mm:ss", Nothing))
                                             Else
                                                 proc_tm = 0
@@ -381,7 +381,7 @@ Partial Public Class Form1
                                             SQL2rdr.Close()
                                             SQL2cmd.Dispose()
 
-                                            If DetRtCd = "000" Then
+                                            If DetRtCd = "0000" Then
                                                 proc_tm2 = DateDiff(DateInterval.Minute, DateTime.ParseExact(DetUriStart, "yyyy/MM/dd HH:mm:ss", Nothing), DateTime.ParseExact(DetUriEnd, "yyyy/MM/dd HH:mm:ss", Nothing))
                                             Else
                                                 proc_tm2 = 0

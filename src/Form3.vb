@@ -832,7 +832,7 @@ perror:
         LastDay = LastDay & Format(DatePart("d", DateTimePicker2.Value), "00") & " 23:59:59"
 
         'SQL文
-        strXQuery = "select mbh_mb_cd from Prinorex.TRN_VisitorHistory where mbh_d >= '" & StartDay & "' and mbh_d <= '" & LastDay & "' group by mbh_mb_cd order by id desc "
+        strXQuery = "select mbh_mb_cd from Prinorex.TRN_VisitorHistory where mbh_d >= '" & StartDay & "' and mbh_d <= '" & LastDay & "' group by mbh_mb_cd order by max(id) desc "
         'コマンドオブジェクトを作成
         SQL2cmd = New SqlClient.SqlCommand(strXQuery)
         '接続先設定
