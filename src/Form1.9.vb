@@ -148,9 +148,7 @@ Partial Public Class Form1
                                         ' and a missing master row adds 0. Example: course 60 plus
                                         ' option 15 gives 75, so a move to 11:00 ends at 12:15.
                                         If DetRtCd = "0000" Then
-                                            ' ParseExact needs uri_start and uri_end to come back
-                                            ' as text in yyyy/MM/dd HH:mm:ss form.
-                                            proc_tm = DateDiff(DateInterval.Minute, DateTime.ParseExact(SPrmStartDateTime, "yyyy/MM/dd HH:mm:ss", Nothing), DateTime.ParseExact(SPrmEndDateTime, "yyyy/MM/dd HH:mm:ss", Nothing))
+                                            proc_tm = DateDiff(DateInterval.Minute, DateTime.Parse(SPrmStartDateTime), DateTime.Parse(SPrmEndDateTime))
                                         Else
                                             proc_tm = 0
                                             strXQuery = "select rt_time from Prinorex.MST_Course where rt_cd = @rt_cd"
@@ -323,7 +321,7 @@ Partial Public Class Form1
                                             SQL2cmd.Dispose()
 
                                             If DetRtCd = "0000" Then
-                                                proc_tm = DateDiff(DateInterval.Minute, DateTime.ParseExact(SPrmStartDateTime, "yyyy/MM/dd HH:mm:ss", Nothing), DateTime.ParseExact(SPrmEndDateTime, "yyyy/MM/dd HH:mm:ss", Nothing))
+                                                proc_tm = DateDiff(DateInterval.Minute, DateTime.Parse(SPrmStartDateTime), DateTime.Parse(SPrmEndDateTime))
                                             Else
                                                 proc_tm = 0
                                                 strXQuery = "select rt_time from Prinorex.MST_Course where rt_cd = @rt_cd"
@@ -382,7 +380,7 @@ Partial Public Class Form1
                                             SQL2cmd.Dispose()
 
                                             If DetRtCd = "0000" Then
-                                                proc_tm2 = DateDiff(DateInterval.Minute, DateTime.ParseExact(DetUriStart, "yyyy/MM/dd HH:mm:ss", Nothing), DateTime.ParseExact(DetUriEnd, "yyyy/MM/dd HH:mm:ss", Nothing))
+                                                proc_tm2 = DateDiff(DateInterval.Minute, DateTime.Parse(DetUriStart), DateTime.Parse(DetUriEnd))
                                             Else
                                                 proc_tm2 = 0
                                                 strXQuery = "select rt_time from Prinorex.MST_Course where rt_cd = @rt_cd"

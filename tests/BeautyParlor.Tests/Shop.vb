@@ -12,6 +12,9 @@ Public Module Shop
                    Ui.Forms.Form1.Timer1.Stop()
                    Ui.Forms.Form1.Timer2.Stop()
                    Array.Clear(UndoBuffer, 0, UndoBuffer.Length)
+                   For Each reader In {SQL1rdr, SQL2rdr, SQL3rdr}
+                       If reader IsNot Nothing Then reader.Close()
+                   Next
                End Sub)
         For Each table In {"TRN_SalesDetails", "TRN_ShiftHours", "TBL_Staff", "MST_Room", "MST_Option", "TBL_Visitor", "TRN_VisitorHistory", "MST_OfficeHours"}
             Db.Exec("delete from Prinorex." & table)
@@ -54,9 +57,14 @@ Public Module Shop
         Db.Exec("insert into Prinorex.MST_Room (rm_cd,rm_nm,rm_sz1,rm_sz2,rm_emp_cd) values (@p0,@p1,72,72,0)", code, name)
     End Sub
 
-    ''' <summary>Reloads the room grid, the course lists and the board, as the program does after a change.</summary>
+    ''' <summary>
+    ''' Reloads the room grid, the booking dialog's course and option lists and the board, as
+    ''' Form1_Load does at the start, before the dialog has been used.
+    ''' </summary>
     Public Sub Reload()
         Ui.Run(Sub()
+                   Ui.Forms.Dialog1.MaskedTextBox1.Text = ""
+                   Ui.Forms.Dialog1.MaskedTextBox2.Text = ""
                    Ui.Forms.Form1.DataGrid1Load()
                    Ui.Forms.Form1.TableLayoutPanel1Load(0)
                    Ui.Forms.Form1.DataGrid2Load()

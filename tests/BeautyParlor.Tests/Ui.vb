@@ -70,7 +70,7 @@ Public Module Ui
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If Not f.Visible OrElse Handled.Contains(f) Then Continue For
             If f.GetType().Name = "MessageBoxForm" Then
-                Handled.Add(f)
+                MarkAnswered(f)
                 Messages.Add(CStr(Field(f, "msgbox_text")))
                 Dim answer As DialogResult = DialogResult.OK
                 If Answers.Count > 0 Then
@@ -82,12 +82,24 @@ Public Module Ui
             ElseIf f.Modal Then
                 Dim responder = Responders.FirstOrDefault(Function(r) r.Key Is f.GetType())
                 If responder.Value IsNot Nothing Then
-                    Handled.Add(f)
+                    MarkAnswered(f)
                     Responders.Remove(responder)
                     Host.BeginInvoke(New MethodInvoker(Sub() responder.Value.Invoke(f)))
+                Else
+                    ' A window that no test answers is closed, and its name kept, so that the
+                    ' run goes on.
+                    MarkAnswered(f)
+                    Messages.Add("unanswered " & f.Name)
+                    Host.BeginInvoke(New MethodInvoker(Sub() f.DialogResult = DialogResult.Cancel))
                 End If
             End If
         Next
+    End Sub
+
+    ''' <summary>Marks one showing of a window as answered; the program shows its dialogs again and again.</summary>
+    Private Sub MarkAnswered(ByVal f As Form)
+        Handled.Add(f)
+        AddHandler f.FormClosed, Sub() Handled.Remove(f)
     End Sub
 
     Private Function Field(ByVal target As Object, ByVal name As String) As Object
