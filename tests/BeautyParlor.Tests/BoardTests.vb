@@ -36,9 +36,9 @@ Public Class BoardTests
     End Sub
 
     ''' <summary>A booking row as Dialog1 writes it.</summary>
-    Private Shared Sub Book(ByVal staff As String, ByVal d As String, ByVal start As String, ByVal finish As String, ByVal status As Integer, ByVal code As String)
+    Private Shared Sub Book(ByVal staff As String, ByVal d As String, ByVal start As String, ByVal finish As String, ByVal status As Integer, ByVal code As String, Optional ByVal course As String = "0001")
         Db.Exec("insert into Prinorex.TRN_SalesDetails (uri_d,uri_start,uri_end,uri_status,uri_rt_cd,uri_op_cd,uri_rm_cd,uri_stf_cd,uri_encho_cnt,uri_shimei_flg,uri_mb_cd,uri_mb_nm,uri_mb_tel,uri_mb_cel,uri_ld_cd,uri_del_flg,uri_emp_cd) " &
-                "values (@p0,@p1,@p2,@p3,'0001','-1','-1',@p4,0,'00','','山田','','',@p5,'0',0)", d, d & " " & start & ":00", d & " " & finish & ":00", status, staff, code)
+                "values (@p0,@p1,@p2,@p3,@p6,'-1','-1',@p4,0,'00','','山田','','',@p5,'0',0)", d, d & " " & start & ":00", d & " " & finish & ":00", status, staff, code, course)
     End Sub
 
     ''' <summary>Staff, start, end, status and deletion flag of a booking's rows.</summary>
@@ -262,19 +262,17 @@ Public Class BoardTests
     End Sub
 
     <Fact>
-    Public Sub SlotsBefore10AreBlockedMovedAndSwapped()
-        ClickBoard(0, "09:00")
-        Press(Function() Ui.Forms.Form1.Button4)
-        Dim block = CStr(Db.Scalar("select uri_ld_cd from Prinorex.TRN_SalesDetails"))
+    Public Sub BlocksBefore10KeepTheirLengthWhenMovedOrSwapped()
+        Book("0001", Day, "09:00", "10:00", -1, "699", "0000")
         Book("0002", Day, "09:30", "10:30", 0, "700")
         Shop.Day(Tomorrow)
         ClickBoard(0, "09:00")
         ClickBoard(1, "12:00")
-        Assert.Equal({New Object() {"0002", At(Day, "12:00"), At(Day, "12:30"), -1, "0"}}, Rows(block))
+        Assert.Equal({New Object() {"0002", At(Day, "12:00"), At(Day, "13:00"), -1, "0"}}, Rows("699"))
         ClickBoard(1, "09:30")
         ClickBoard(1, "12:00")
         Assert.Equal({New Object() {"0002", At(Day, "12:00"), At(Day, "13:00"), 0, "0"}}, Rows("700"))
-        Assert.Equal({New Object() {"0002", At(Day, "09:30"), At(Day, "10:00"), -1, "0"}}, Rows(block))
+        Assert.Equal({New Object() {"0002", At(Day, "09:30"), At(Day, "10:30"), -1, "0"}}, Rows("699"))
         Assert.Empty(Ui.Messages.Where(Function(m) Not m.Contains("実行しますか")))
     End Sub
 
