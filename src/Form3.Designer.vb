@@ -204,6 +204,7 @@ Me.Button6.UseVisualStyleBackColor = True
 '
 'DataGridView1
 '
+Me.DataGridView1.AllowUserToAddRows = False
 Me.DataGridView1.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Left) _
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
 DataGridViewCellStyle1.Alignment = System.Windows.Forms.DataGridViewContentAlignment.MiddleCenter

@@ -63,6 +63,9 @@ Public Module Ui
         thread.SetApartmentState(ApartmentState.STA)
         thread.Start()
         ready.WaitOne()
+        ' The UI thread stops before the runner unloads the tests' domain, so that no painting
+        ' is left running in it.
+        AddHandler AppDomain.CurrentDomain.DomainUnload, Sub() Run(Sub() Application.ExitThread())
     End Sub
 
     Private Sub Watch(ByVal sender As Object, ByVal e As EventArgs)
