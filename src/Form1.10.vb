@@ -356,13 +356,15 @@ Partial Public Class Form1
         SQL1cmd.Dispose()
 
         DataGrid1Load()
+        RoomPosition = -1
     End Sub
     Private Sub 編集EToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 編集EToolStripMenuItem2.Click
         If RoomPosition <> -1 Then
             ' Each room takes two grid columns, so the name cell is at RoomPosition * 2.
-            DataGridView1(RoomPosition * 2, 0).Selected = True
+            DataGridView1.CurrentCell = DataGridView1(RoomPosition * 2, 0)
             DataGridView1.ReadOnly = False
             DataGridView1.EditMode = DataGridViewEditMode.EditOnEnter
+            DataGridView1.BeginEdit(True)
         End If
     End Sub
     Private Sub 削除DToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 削除DToolStripMenuItem3.Click
@@ -396,18 +398,21 @@ Partial Public Class Form1
             End If
             SQL1cmd.Dispose()
             DataGrid1Load()
+            RoomPosition = -1
         End If
     End Sub
 
-    Private Sub DataGridView1_CellParsing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellParsingEventArgs) Handles DataGridView1.CellParsing
+    Private Sub DataGridView1_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellEndEdit
 
         ' The edited name is written immediately to room code RoomPosition + 1.
         strXQuery = "UPDATE Prinorex.MST_Room SET rm_nm = @rm_nm WHERE rm_cd = '" & Format(RoomPosition + 1, "00") & "' "
         SQL1cmd = New SqlCommand(strXQuery)
         SQL1cmd.Connection = SQL1cnn
-        SQL1cmd.Parameters.AddWithValue("@rm_nm", e.Value.ToString)
+        SQL1cmd.Parameters.AddWithValue("@rm_nm", Convert.ToString(DataGridView1(e.ColumnIndex, e.RowIndex).Value))
         SQL1cmd.ExecuteNonQuery()
         SQL1cmd.Dispose()
+        ' Back to the grid's default, so leaving the cell starts no edit of the next one.
+        DataGridView1.EditMode = DataGridViewEditMode.EditOnKeystrokeOrF2
 
     End Sub
 

@@ -19,6 +19,8 @@ Partial Public Class Form1
                 ReturnColumn1 = sender.SelectedCells(i).ColumnIndex
                 ReturnRow1 = sender.SelectedCells(i).RowIndex
             Else
+                ' The highlighted cell gets its original style back before the grid may be reloaded.
+                DataGridView1.Rows(ReturnRow1).Cells(ReturnColumn1).Style = ReturnCcellstyle1
                 ' A move is allowed only when exactly one of the two rooms holds a booking, so a
                 ' booking only ever goes into a free room. And binds tighter than Or here.
                 If RsrvRoom(CountRoom) <> 0 And RsrvRoom(RoomPosition) = 0 Or
@@ -69,12 +71,10 @@ Partial Public Class Form1
                         DataGrid1Load()
                     End If
                 End If
-                ' Whether the move was confirmed or not, clear the source selection and restore
-                ' the highlighted cell's original style.
+                ' Whether the move was confirmed or not, clear the source selection.
                 RoomPosition = -1
                 sender.CurrentCell = Nothing
                 RoomPosition = -1
-                DataGridView1.Rows(ReturnRow1).Cells(ReturnColumn1).Style = ReturnCcellstyle1
             End If
         Next
 
