@@ -4,4 +4,7 @@ set -e
 source "$(dirname "$0")/setup.sh"
 cd "$root"
 dotnet build src/BeautyParlor.vbproj -v q -nologo
-exec mono src/bin/Debug/net48/BeautyParlor.exe
+# Mono names every other process after its executable file, and the program finds a copy of
+# itself already running by its own name: the runtime is started under the program's name.
+[ -x .data/BeautyParlor ] || cp "$(readlink -f "$(command -v mono)")" .data/BeautyParlor
+exec .data/BeautyParlor src/bin/Debug/net48/BeautyParlor.exe
