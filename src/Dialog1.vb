@@ -513,7 +513,11 @@ Public Class Dialog1
         While SQL2rdr.Read() = True
             TextBox1.Text = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("mb_cd"))
             TextBox2.Text = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("mb_name"))
-            MaskedTextBox3.Text = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("mb_tel"))
+            If IsDBNull(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("mb_tel"))) = True Then
+                MaskedTextBox3.Text = ""
+            Else
+                MaskedTextBox3.Text = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("mb_tel"))
+            End If
         End While
         SQL2rdr.Close()
         SQL2cmd.Dispose()

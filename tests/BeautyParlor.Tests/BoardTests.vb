@@ -340,6 +340,26 @@ Public Class BoardTests
     End Sub
 
     <Fact>
+    Public Sub DialogPicksAVisitorStoredWithoutAPhone()
+        Db.Exec("insert into Prinorex.TBL_Visitor (mb_cd,mb_name,mb_furigana,mb_sex,mb_area,mb_address1,mb_address2,mb_mail,mb_hair,mb_skin,mb_allergy,mb_notice,mb_del_flg,mb_emp_cd) " &
+                "values ('BP000001','佐藤恵','さとうめぐみ','1','-1','','','','-1','-1','-1','','0',0)")
+        ClickBoard(0, "11:00")
+        Dim picked() As String = Nothing
+        Ui.OnDialog(Of Dialog1)(Sub(d)
+                                    d.TextBox2.Text = "佐藤"
+                                    d.Button1.PerformClick()
+                                    d.ListBox1.SelectedIndex = 0
+                                    GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(d.ListBox1, {EventArgs.Empty})
+                                    picked = {d.TextBox1.Text, d.TextBox2.Text, d.MaskedTextBox3.Text.Trim(" "c, "-"c)}
+                                    d.OK_Button.PerformClick()
+                                End Sub)
+        Press(Function() Ui.Forms.Form1.予約Button1)
+        Assert.Equal({"BP000001", "佐藤恵", ""}, picked)
+        Assert.Equal("BP000001", Db.Scalar("select uri_mb_cd from Prinorex.TRN_SalesDetails where uri_del_flg = '0'"))
+        Assert.Empty(Ui.Messages)
+    End Sub
+
+    <Fact>
     Public Sub DialogBeepsAndSavesNothingOnABadlyFormedTime()
         ClickBoard(0, "11:00")
         Dim stillOpen As Boolean

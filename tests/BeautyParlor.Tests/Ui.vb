@@ -87,7 +87,15 @@ Public Module Ui
                 If responder.Value IsNot Nothing Then
                     MarkAnswered(f)
                     Responders.Remove(responder)
-                    Host.BeginInvoke(New MethodInvoker(Sub() responder.Value.Invoke(f)))
+                    ' An answer that throws closes the window and keeps the error, so that the test fails instead of waiting.
+                    Host.BeginInvoke(New MethodInvoker(Sub()
+                                                           Try
+                                                               responder.Value.Invoke(f)
+                                                           Catch ex As Exception
+                                                               Messages.Add(ex.ToString())
+                                                               f.DialogResult = DialogResult.Cancel
+                                                           End Try
+                                                       End Sub))
                 Else
                     ' A window that no test answers is closed, and its name kept, so that the
                     ' run goes on.
