@@ -380,11 +380,12 @@ Public Class Dialog1
 
         Dim data_num As Integer
 
-        strXQuery = "select count(*) from Prinorex.TBL_Visitor "
+        ' The new code follows the highest code in use, so a removed row frees no code for reuse.
+        strXQuery = "select max(substring(mb_cd, 3, 6)) from Prinorex.TBL_Visitor "
         SQL2cmd = New SqlCommand(strXQuery)
         SQL2cmd.Connection = SQL2cnn
         data_num = 0
-        If SQL2cmd.ExecuteScalar() <> 0 Then
+        If Not IsDBNull(SQL2cmd.ExecuteScalar()) Then
             data_num = SQL2cmd.ExecuteScalar()
         End If
         SQL2cmd.Dispose()

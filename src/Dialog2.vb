@@ -341,7 +341,7 @@ Public Class Dialog2
         ' ** 動線中止ボタンクリック **
         CountRoom = SaveRoom
         '***  売上明細検索  ***'
-        strXQuery = "select * from Prinorex.TRN_SalesDetails where uri_del_flg = '0' and uri_stf_cd = @stf and uri_ld_cd = @ld and uri_rm_cd = @rm"
+        strXQuery = "select * from Prinorex.TRN_SalesDetails where uri_del_flg = '0' and ( uri_status = 3 or uri_status = 4 ) and uri_stf_cd = @stf and uri_ld_cd = @ld and uri_rm_cd = @rm"
         SQL2cmd = New SqlClient.SqlCommand(strXQuery)
         SQL2cmd.Connection = SQL2cnn
         AddRoomParameters(SQL2cmd)
@@ -383,15 +383,15 @@ Public Class Dialog2
                                 & "uri_del_flg = " & QuoteText(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_del_flg"))) & " , " _
                                 & "uri_shimei_flg = " & QuoteText(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_shimei_flg"))) & " , " _
                                 & "uri_encho_cnt = " & SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_encho_cnt")) & " , " _
-                                & "uri_u_encho = " & SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_u_encho")) & " " _
-                                & "uri_u_shimei = " & SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_u_shimei")) & " " _
-                                & "uri_u_course = " & SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_u_course")) & " " _
-                                & "uri_u_kingaku = " & SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_u_kingaku")) & " " _
-                                & "uri_g_encho = " & SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_g_encho")) & " " _
-                                & "uri_g_shimei = " & SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_g_shimei")) & " " _
-                                & "uri_g_course = " & SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_g_course")) & " " _
+                                & "uri_u_encho = " & SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_u_encho")) & " , " _
+                                & "uri_u_shimei = " & SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_u_shimei")) & " , " _
+                                & "uri_u_course = " & SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_u_course")) & " , " _
+                                & "uri_u_kingaku = " & SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_u_kingaku")) & " , " _
+                                & "uri_g_encho = " & SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_g_encho")) & " , " _
+                                & "uri_g_shimei = " & SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_g_shimei")) & " , " _
+                                & "uri_g_course = " & SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_g_course")) & " , " _
                                 & "uri_g_kingaku = " & SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_g_kingaku")) & " "
-            UndoBuffer(0) = UndoBuffer(0) & "where uri_del_flg = '1' and uri_status = 0 and uri_stf_cd = " & QuoteText(RoomStaff(CountRoom)) & " and uri_ld_cd = " & QuoteText(RsrvRoom(CountRoom)) & " and uri_rm_cd = '-1'"
+            UndoBuffer(0) = UndoBuffer(0) & "where uri_del_flg = '1' and uri_status = 1 and uri_stf_cd = " & QuoteText(RoomStaff(CountRoom)) & " and uri_ld_cd = " & QuoteText(RsrvRoom(CountRoom)) & " and uri_rm_cd = '-1'"
             UndoBuffer(1) = ""
         End If
         SQL2rdr.Close()

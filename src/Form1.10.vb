@@ -159,7 +159,7 @@ Partial Public Class Form1
         ' Day 0 of the next month is the last day of this month. For a selection in February 2023,
         ' the first day is Feb 1 and the last is Feb 28, a difference of 27, plus 2 gives 29. The
         ' loop then runs from 1 to 28.
-        DayCount = DateDiff(DateInterval.Day, DateSerial(DatePart(DateInterval.Year, MonthCalendar1.SelectionStart), DatePart(DateInterval.Month, MonthCalendar1.SelectionStart), 1), DateSerial(DatePart(DateInterval.Year, MonthCalendar1.SelectionEnd), DatePart(DateInterval.Month, MonthCalendar1.SelectionEnd) + 1, 0)) + 2
+        DayCount = DateDiff(DateInterval.Day, DateSerial(DatePart(DateInterval.Year, MonthCalendar1.SelectionStart), DatePart(DateInterval.Month, MonthCalendar1.SelectionStart), 1), DateSerial(DatePart(DateInterval.Year, MonthCalendar1.SelectionStart), DatePart(DateInterval.Month, MonthCalendar1.SelectionStart) + 1, 0)) + 2
 
         For counter As Integer = 1 To DayCount - 1
             ' Only the first character of the localized weekday name is shown.
@@ -173,7 +173,18 @@ Partial Public Class Form1
         Else
             e.HasMorePages = False
         End If
+        prnPen.Dispose()
+        prnFont1.Dispose()
+        prnFont2.Dispose()
 
+    End Sub
+
+    Private Sub PrintDocument2_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument2.BeginPrint
+        ' Every print job, the preview's and the printer's, starts again from the first page, the
+        ' course reader and a zero total.
+        PageCurrent = 0
+        SalesAmount = 0
+        SessionCurrent = 1
     End Sub
 
     Private Sub PrintDocument2_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument2.PrintPage
@@ -234,8 +245,8 @@ Partial Public Class Form1
         Next
 
         ' The reader is opened only on the first page of the first section and is read across
-        ' later PrintPage calls. PageCurrent and SessionCurrent must therefore be reset before
-        ' each preview.
+        ' later PrintPage calls. PageCurrent and SessionCurrent are therefore reset at the start
+        ' of each print job (BeginPrint).
         If PageCurrent = 1 And SessionCurrent = 1 Then
             strXQuery = "select * from Prinorex.MST_Course where rt_cd != '0000'"
             SQL1cmd = New SqlCommand(strXQuery)
@@ -247,7 +258,7 @@ Partial Public Class Form1
         ' Each page holds 54 rows, 18 units apart, starting at y+90. The last row ends at y+1062,
         ' where the total box starts.
         For counter As Integer = 1 To 54
-            ' EndOfFile holds True while a row was read.
+            ' EndOfFile holds True while a row was read, or when the options are still to be read.
             EndOfFile = SQL1rdr.Read
             If EndOfFile Then
                 If SessionCurrent = 1 Then
@@ -286,6 +297,7 @@ Partial Public Class Form1
                     SQL1cmd.Connection = SQL1cnn
                     SQL1rdr = SQL1cmd.ExecuteReader()
                     SessionCurrent = 2
+                    EndOfFile = True
                 Else
                     Exit For
                 End If
@@ -302,6 +314,9 @@ Partial Public Class Form1
             SQL1cmd.Dispose()
             e.HasMorePages = False
         End If
+        prnPen.Dispose()
+        prnFont1.Dispose()
+        prnFont2.Dispose()
 
     End Sub
 

@@ -312,8 +312,8 @@ Partial Public Class Form1
             SQL2cmd.Parameters.AddWithValue("@k1", DateKey.ToString("yyyy/MM/dd HH:mm:ss"))
             SQL2cmd.Parameters.AddWithValue("@k10", DateKey10.ToString("yyyy/MM/dd HH:mm:ss"))
             SQL2rdr = SQL2cmd.ExecuteReader
-            ' CheckRoomCd stays "0000" when no booking row matches.
-            CheckRoomCd = "0000"
+            ' CheckRoomCd stays empty when no booking row matches.
+            CheckRoomCd = ""
             If SQL2rdr.Read = True Then
                 CheckRoomID = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("id"))
                 CheckRoomStart = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_start"))
@@ -347,7 +347,7 @@ Partial Public Class Form1
                 UndoBuffer(0) = "update Prinorex.TRN_SalesDetails set uri_start = '" & (DateTime.Parse(CheckRoomStart)).ToString("yyyy/MM/dd HH:mm:ss") & "' , " & "uri_end = '" & (DateTime.Parse(CheckRoomEnd)).ToString("yyyy/MM/dd HH:mm:ss") & "' " & "where id = " & CheckRoomID & " "
                 UndoBuffer(1) = ""
                 CheckEnchoMinute = DateDiff(DateInterval.Minute, DateTime.Parse(CheckRoomStart), DateTime.Parse(CheckRoomEnd))
-                strXQuery = "update Prinorex.TRN_SalesDetails set uri_start = @st , " & "uri_end = @en where uri_del_flg = '0'" & " and uri_stf_cd = @stf and uri_ld_cd = @ld"
+                strXQuery = "update Prinorex.TRN_SalesDetails set uri_start = @st , " & "uri_end = @en where uri_del_flg = '0'" & " and uri_stf_cd = @stf and uri_ld_cd = @ld and id = @id"
                 SQL3cmd = New SqlClient.SqlCommand
                 SQL3cmd.CommandText = strXQuery
                 SQL3cmd.Connection = SQL3cnn
@@ -355,6 +355,7 @@ Partial Public Class Form1
                 SQL3cmd.Parameters.AddWithValue("@en", (DateAdd(DateInterval.Minute, CheckEnchoMinute, Now)).ToString("yyyy/MM/dd HH:mm:ss"))
                 SQL3cmd.Parameters.AddWithValue("@stf", If(RsrvStaffExec, ""))
                 SQL3cmd.Parameters.AddWithValue("@ld", CStr(PositionRsrv))
+                SQL3cmd.Parameters.AddWithValue("@id", CheckRoomID)
                 SQL3cmd.ExecuteNonQuery()
                 SQL3cmd.Dispose()
 

@@ -138,7 +138,7 @@ Partial Public Class Form1
                 If CountIDCD = 1 Then   'IDが１件しか無い
                     ' The undo statement is stored before the soft delete runs. Rows are flagged,
                     ' never removed.
-                    UndoBuffer(0) = "update Prinorex.TRN_SalesDetails set uri_del_flg = '0' where uri_del_flg = '1' and uri_ld_cd = " & CType(PositionRsrv, String) & " and uri_d = '" & FormatDateTime(ForwardDate, DateFormat.ShortDate) & "' "
+                    UndoBuffer(0) = "update Prinorex.TRN_SalesDetails set uri_del_flg = '0' where uri_del_flg = '1' and uri_ld_cd = " & CType(PositionRsrv, String) & " and ( uri_d = '" & FormatDateTime(ForwardDate, DateFormat.ShortDate) & "' or uri_d = '" & FormatDateTime(BackwardDate, DateFormat.ShortDate) & "' )"
                     strXQuery = "update Prinorex.TRN_SalesDetails set uri_del_flg = '1' where uri_del_flg = '0' and uri_ld_cd = " & CType(PositionRsrv, String) & " and ( uri_d = '" & FormatDateTime(ForwardDate, DateFormat.ShortDate) & "' or uri_d = '" & FormatDateTime(BackwardDate, DateFormat.ShortDate) & "' )"
                     SQL3cmd = New SqlClient.SqlCommand(strXQuery)
                     SQL3cmd.Connection = SQL3cnn
@@ -150,7 +150,7 @@ Partial Public Class Form1
                     If MsgBox(vbCrLf & "この予約は複数人の団体で登録されています。" & vbCrLf & _
                                "一括で取り消しますか？" & vbCrLf, MsgBoxStyle.YesNo, "BeautyParlor") = MsgBoxResult.Yes Then
                         'すべてのリレーション取消し処理
-                        UndoBuffer(0) = "update Prinorex.TRN_SalesDetails set uri_del_flg = '0' where uri_del_flg = '1' and uri_ld_cd = " & CType(PositionRsrv, String) & " and uri_d = '" & FormatDateTime(ForwardDate, DateFormat.ShortDate) & "' "
+                        UndoBuffer(0) = "update Prinorex.TRN_SalesDetails set uri_del_flg = '0' where uri_del_flg = '1' and uri_ld_cd = " & CType(PositionRsrv, String) & " and ( uri_d = '" & FormatDateTime(ForwardDate, DateFormat.ShortDate) & "' or uri_d = '" & FormatDateTime(BackwardDate, DateFormat.ShortDate) & "' )"
                         strXQuery = "update Prinorex.TRN_SalesDetails set uri_del_flg = '1' where uri_del_flg = '0' and uri_ld_cd = " & CType(PositionRsrv, String) & " and ( uri_d = '" & FormatDateTime(ForwardDate, DateFormat.ShortDate) & "' or uri_d = '" & FormatDateTime(BackwardDate, DateFormat.ShortDate) & "' )"
                         SQL3cmd = New SqlClient.SqlCommand(strXQuery)
                         SQL3cmd.Connection = SQL3cnn

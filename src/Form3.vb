@@ -881,13 +881,13 @@ perror:
 
         '顧客基本情報から件数を取得
         'SQL文
-        strXQuery = "select count(*) from Prinorex.TBL_Visitor "
+        strXQuery = "select max(substring(mb_cd, 3, 6)) from Prinorex.TBL_Visitor "
         'コマンドオブジェクトの生成
         SQL2cmd = New SqlClient.SqlCommand(strXQuery)
         '接続先の指定
         SQL2cmd.Connection = SQL2cnn
         '件数取得
-        If SQL2cmd.ExecuteScalar() <> 0 Then
+        If Not IsDBNull(SQL2cmd.ExecuteScalar()) Then
             intPhone_w = SQL2cmd.ExecuteScalar() '件数入力
         End If
         'リーセット
@@ -922,9 +922,8 @@ perror:
 
         strXQuery = strXQuery & "values ("
 
-        ' The new customer code is "BP" plus the current row count plus one, padded to six digits.
-        ' With 41 rows the new code is BP000042. Format pads to at least six digits, so a count of
-        ' 999999 gives BP1000000.
+        ' The new customer code is "BP" plus the highest code's number plus one, padded to six
+        ' digits, so a removed row frees no code for reuse. After BP000041 the new code is BP000042.
         strXQuery = strXQuery & "'BP" & Format((intPhone_w + 1), "000000") & "',"
 
         strXQuery = strXQuery & "@mb_name,"

@@ -237,6 +237,16 @@ Public Class BoardTests
         Assert.Equal({New Object() {"0001", At(Day, "13:00"), At(Day, "14:00"), 0, "0"}}, Rows("500"))
         Press(Function() Ui.Forms.Form1.Button7)
         Assert.Equal({New Object() {"0001", At(Day, "13:00"), At(Day, "14:00"), 0, "0"}}, Rows("500"))
+
+        ' A group with rows on the board's day and the next: the whole group is cancelled, and restored.
+        Book("0001", Day, "16:00", "17:00", 0, "501")
+        Book("0002", Tomorrow.AddDays(1).ToString("yyyy/MM/dd"), "16:00", "17:00", 0, "501")
+        Shop.Day(Tomorrow)
+        ClickBoard(0, "16:00")
+        Press(Function() Ui.Forms.Form1.Button6)
+        Assert.Equal({"1", "1"}, Rows("501").Select(Function(r) r(4)))
+        Press(Function() Ui.Forms.Form1.Button7)
+        Assert.Equal({"0", "0"}, Rows("501").Select(Function(r) r(4)))
     End Sub
 
     <Fact>
@@ -277,6 +287,29 @@ Public Class BoardTests
     End Sub
 
     <Fact>
+    Public Sub StartingAHeldBlockRestartsThatBlockAlone()
+        ' Two blocks of one staff member under one code; then a block held and cancelled elsewhere
+        ' before the start.
+        Book("0001", Shop.Today, "13:00", "14:00", -1, "950", "0000")
+        Book("0001", Shop.Today, "15:00", "15:30", -1, "950", "0000")
+        Book("0002", Shop.Today, "13:00", "14:00", -1, "951", "0000")
+        WholeToday()
+        ClickBoard(0, "13:00")
+        Dim pressed = Date.Now
+        Press(Function() Ui.Forms.Form1.Button3)
+        Dim blocks = Db.Rows("select id, uri_start, uri_end from Prinorex.TRN_SalesDetails where uri_ld_cd = '950' order by id")
+        Assert.InRange(CDate(blocks(0)(1)), pressed.AddSeconds(-1), Date.Now)
+        Assert.Equal(60, DateDiff(DateInterval.Minute, CDate(blocks(0)(1)), CDate(blocks(0)(2))))
+        Assert.Equal({At(Shop.Today, "15:00"), At(Shop.Today, "15:30")}, {blocks(1)(1), blocks(1)(2)})
+
+        WholeToday()
+        ClickBoard(1, "13:00")
+        Db.Exec("update Prinorex.TRN_SalesDetails set uri_del_flg = '1' where uri_ld_cd = '951'")
+        Press(Function() Ui.Forms.Form1.Button3)
+        Assert.Equal({At(Shop.Today, "13:00"), At(Shop.Today, "14:00")}, Rows("951")(0).Skip(1).Take(2))
+    End Sub
+
+    <Fact>
     Public Sub ActionsRefuseBookingsInTheWrongStatus()
         Book("0001", Shop.Today, "13:00", "14:00", 1, "800")
         Book("0002", Shop.Today, "13:00", "14:00", 2, "801")
@@ -313,7 +346,7 @@ Public Class BoardTests
     <Fact>
     Public Sub DialogFindsPicksAndRegistersVisitors()
         Db.Exec("insert into Prinorex.TBL_Visitor (mb_cd,mb_name,mb_furigana,mb_tel,mb_cel,mb_del_flg,mb_emp_cd) values ('BP000001','鈴木花子','スズキハナコ','090-1111-2222','','0',0)")
-        Db.Exec("insert into Prinorex.TBL_Visitor (mb_cd,mb_name,mb_furigana,mb_tel,mb_cel,mb_del_flg,mb_emp_cd) values ('BP000002','高橋','タカハシ','03-3333-4444','','0',0)")
+        Db.Exec("insert into Prinorex.TBL_Visitor (mb_cd,mb_name,mb_furigana,mb_tel,mb_cel,mb_del_flg,mb_emp_cd) values ('BP000003','高橋','タカハシ','03-3333-4444','','0',0)")
         ClickBoard(0, "11:00")
         Dim found As New List(Of String)
         Ui.OnDialog(Of Dialog1)(Sub(d)
@@ -321,7 +354,7 @@ Public Class BoardTests
                                     d.Button1.PerformClick()
                                     found.AddRange(d.ListBox1.Items.Cast(Of String))
                                     d.Button3.PerformClick()
-                                    d.TextBox1.Text = "0002"
+                                    d.TextBox1.Text = "0003"
                                     d.Button1.PerformClick()
                                     found.AddRange(d.ListBox1.Items.Cast(Of String))
                                     d.ListBox1.SelectedIndex = 0
@@ -334,8 +367,9 @@ Public Class BoardTests
                                     d.Cancel_Button.PerformClick()
                                 End Sub)
         Press(Function() Ui.Forms.Form1.予約Button1)
-        Assert.Equal({"鈴木花子", "高橋", "BP000002 高橋", "0"}, found)
-        Assert.Equal({"BP000003", "伊藤", "0"}, Db.Rows("select mb_cd, mb_name, mb_del_flg from Prinorex.TBL_Visitor where mb_name = '伊藤'")(0))
+        Assert.Equal({"鈴木花子", "高橋", "BP000003 高橋", "0"}, found)
+        ' BP000002 is gone from the table: the new code follows the highest one, not the row count.
+        Assert.Equal({"BP000004", "伊藤", "0"}, Db.Rows("select mb_cd, mb_name, mb_del_flg from Prinorex.TBL_Visitor where mb_name = '伊藤'")(0))
         Assert.Equal(0, Db.Scalar("select count(*) from Prinorex.TRN_SalesDetails"))
     End Sub
 

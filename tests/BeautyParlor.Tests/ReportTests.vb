@@ -52,6 +52,24 @@ Public Class ReportTests
     End Sub
 
     <Fact>
+    Public Sub DailyReportGoesOnToTheOptionsAfterAFullPageAndPrintsAgainFromThePreview()
+        ' With the two courses above, 53 courses fill the first page up to its last row.
+        For n = 3 To 53
+            Shop.Course(n.ToString("0000"), "コース" & n, 30, 1000)
+        Next
+        RoomTests.Booking(-1, 1, 60, course:="0003", [option]:="0001")
+        Shop.Day(Date.Today)
+        Preview()
+        Assert.Equal(1000 + 2000, Field("SalesAmount"))
+        ' The preview's print button prints the document once more.
+        Ui.Run(Sub()
+                   Ui.Forms.Form1.PrintDocument2.PrintController = New Printing.PreviewPrintController()
+                   Ui.Forms.Form1.PrintDocument2.Print()
+               End Sub)
+        Assert.Equal({2, 1000 + 2000}, {Field("PageCurrent"), Field("SalesAmount")})
+    End Sub
+
+    <Fact>
     Public Sub MainMenuOpensTheStaffVisitorAndMasterWindowsAndTheAboutBox()
         Ui.Run(Sub()
                    Ui.Forms.Form1.カスタマイズCToolStripMenuItem.PerformClick()

@@ -109,6 +109,8 @@ Public Class VisitorTests
 
     <Fact>
     Public Sub AddChangeDeleteAndClearVisitor()
+        ' A deleted visitor under a later code than the row count: the new code follows it.
+        Visitor("BP000005", "鈴木一郎", "すずきいちろう", "1")
         ShowVisitors()
         Press(Function() Ui.Forms.Form3.Button4, Sub(f)
                                                      f.TextBox2.Text = "田中優子"
@@ -119,8 +121,8 @@ Public Class VisitorTests
                                                      f.MaskedTextBox4.Text = "090-1234-5678"
                                                      f.TextBox8.Text = "香料に注意"
                                                  End Sub)
-        Assert.Equal(New Object() {"BP000001", "田中優子", "たなかゆうこ", "1", "12", New Date(1985, 3, 15), "090-1234-5678", "-1", "香料に注意", "0"},
-                     Db.Rows("select mb_cd,mb_name,mb_furigana,mb_sex,mb_area,mb_birthday,mb_cel,mb_hair,mb_notice,mb_del_flg from Prinorex.TBL_Visitor").Single())
+        Assert.Equal(New Object() {"BP000006", "田中優子", "たなかゆうこ", "1", "12", New Date(1985, 3, 15), "090-1234-5678", "-1", "香料に注意", "0"},
+                     Db.Rows("select mb_cd,mb_name,mb_furigana,mb_sex,mb_area,mb_birthday,mb_cel,mb_hair,mb_notice,mb_del_flg from Prinorex.TBL_Visitor where mb_del_flg = '0'").Single())
         Assert.Equal({"田中優子"}, Listed())
 
         Pick(0)
@@ -129,7 +131,7 @@ Public Class VisitorTests
                    Ui.Forms.Form3.RadioButton2.Checked = True
                    Ui.Forms.Form3.Button5.PerformClick()
                End Sub)
-        Assert.Equal(New Object() {"田中裕子", "2", "0"}, Db.Rows("select mb_name,mb_sex,mb_del_flg from Prinorex.TBL_Visitor where mb_cd = 'BP000001'").Single())
+        Assert.Equal(New Object() {"田中裕子", "2", "0"}, Db.Rows("select mb_name,mb_sex,mb_del_flg from Prinorex.TBL_Visitor where mb_cd = 'BP000006'").Single())
         Assert.Equal({"田中裕子"}, Listed())
 
         Pick(0)
@@ -137,7 +139,7 @@ Public Class VisitorTests
                    Ui.Forms.Form3.CheckBox1.Checked = True
                    Ui.Forms.Form3.Button5.PerformClick()
                End Sub)
-        Assert.Equal("1", Db.Scalar("select mb_del_flg from Prinorex.TBL_Visitor where mb_cd = 'BP000001'"))
+        Assert.Equal("1", Db.Scalar("select mb_del_flg from Prinorex.TBL_Visitor where mb_cd = 'BP000006'"))
         Assert.Empty(Listed())
 
         Ui.Run(Sub() Ui.Forms.Form3.Button2.PerformClick())
