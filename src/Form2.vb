@@ -97,9 +97,9 @@ Public Class Form2
                 TextBox5.Text = ""
             Else
                 MaskedTextBox4.Text = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("stf_birthday"))
-                ' DateDiff by year counts year boundaries, so before this year's birthday the
-                ' result is one more than the completed years.
-                TextBox5.Text = DateDiff(DateInterval.Year, Date.Parse(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("stf_birthday"))), Now) & "歳"  ' 年齢
+                ' Completed years: the yyyyMMdd numbers differ by less than 10000 before this
+                ' year's birthday.
+                TextBox5.Text = (CInt(Format(Now, "yyyyMMdd")) - CInt(Format(Date.Parse(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("stf_birthday"))), "yyyyMMdd"))) \ 10000 & "歳"  ' 年齢
             End If
             If IsDBNull(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("stf_entering"))) Then
                 MaskedTextBox5.Text = ""
@@ -161,8 +161,8 @@ Public Class Form2
                         DateSerial(DatePart(DateInterval.Year, MonthCalendar1.SelectionStart), _
                                     DatePart(DateInterval.Month, MonthCalendar1.SelectionStart), 1), _
                         DateSerial(DatePart(DateInterval.Year, _
-                                    MonthCalendar1.SelectionEnd), _
-                                    DatePart(DateInterval.Month, MonthCalendar1.SelectionEnd) + 1, 0), _
+                                    MonthCalendar1.SelectionStart), _
+                                    DatePart(DateInterval.Month, MonthCalendar1.SelectionStart) + 1, 0), _
                             FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) + 2
 
         DataGridView1.RowCount = DaysinStuff
@@ -237,8 +237,8 @@ Public Class Form2
 
             WorkDate = FormatDateTime(WorkDay, DateFormat.ShortDate)
             EndDate = FormatDateTime(DateSerial(DatePart(DateInterval.Year, _
-                                MonthCalendar1.SelectionEnd), _
-                                DatePart(DateInterval.Month, MonthCalendar1.SelectionEnd), x + 1), DateFormat.ShortDate)
+                                MonthCalendar1.SelectionStart), _
+                                DatePart(DateInterval.Month, MonthCalendar1.SelectionStart), x + 1), DateFormat.ShortDate)
 
             ' Rows match only when the short date string equals the stored sft_work_d, which the
             ' click handler writes as yyyy/MM/dd.
@@ -385,7 +385,7 @@ ERR:    If Not Err.Number = 0 Then
                         If DateDiff("d", Now, DateTime.ParseExact(WorkDay, "yyyy/MM/dd HH:mm:ss", Nothing), FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) < 0 Then
                             My.Computer.Audio.PlaySystemSound(System.Media.SystemSounds.Hand)
                             sender.CurrentCell = Nothing
-                            Exit Sub
+                            Exit For
                         End If
                     End If
                     WorkDay = Format(DatePart("yyyy", MonthCalendar1.SelectionStart, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1), "0000") & "/"
@@ -465,11 +465,12 @@ ERR:    If Not Err.Number = 0 Then
                         SQL1cmd.Dispose()
                     End If
                     SQL2cmd.Dispose()
-                    ' Rebuilds this grid and Form1's grid so both show the change.
-                    DataGrid3Load()
-                    Form1.DataGrid2Load()
                 End If
             Next
+            ' Rebuilds this grid and Form1's grid once every selected day is done, so both show the
+            ' change; a rebuild inside the loop would clear the selection it walks.
+            DataGrid3Load()
+            Form1.DataGrid2Load()
         Else
             My.Computer.Audio.PlaySystemSound(System.Media.SystemSounds.Hand)
         End If
@@ -803,7 +804,8 @@ ERR:    If Not Err.Number = 0 Then
 
         If MonthNowPastFuture > 0 Then
             ' PrintPage adds one per page and stops once PageCurrent reaches PageCounter, so the
-            ' counter must be reset before each preview. With 2, page 1 continues and page 2 ends.
+            ' counter is reset before each print job (BeginPrint). With 2, page 1 continues and page
+            ' 2 ends.
             PageCounter = 2
             PageCurrent = 0
 
@@ -842,6 +844,11 @@ ERR:    If Not Err.Number = 0 Then
 
         PrintPreviewDialog1.ShowDialog()
 
+    End Sub
+
+    Private Sub PrintDocument_BeginPrint(ByVal sender As Object, ByVal e As Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint, PrintDocument2.BeginPrint
+        ' Every print job, the preview's and the printer's, starts again from the first page.
+        PageCurrent = 0
     End Sub
 
     ''' <summary>
@@ -907,8 +914,8 @@ ERR:    If Not Err.Number = 0 Then
                         DateSerial(DatePart(DateInterval.Year, MonthCalendar1.SelectionStart), _
                                     DatePart(DateInterval.Month, MonthCalendar1.SelectionStart), 1), _
                         DateSerial(DatePart(DateInterval.Year, _
-                                    MonthCalendar1.SelectionEnd), _
-                                    DatePart(DateInterval.Month, MonthCalendar1.SelectionEnd) + 1, 0), _
+                                    MonthCalendar1.SelectionStart), _
+                                    DatePart(DateInterval.Month, MonthCalendar1.SelectionStart) + 1, 0), _
                             FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) + 2
 
         '１列目に日付を表示する
@@ -926,6 +933,9 @@ ERR:    If Not Err.Number = 0 Then
         Else
             e.HasMorePages = False ' 停止
         End If
+        fpen.Dispose()
+        fontTitle.Dispose()
+        fontText.Dispose()
 
     End Sub
 
@@ -987,8 +997,8 @@ ERR:    If Not Err.Number = 0 Then
                         DateSerial(DatePart(DateInterval.Year, MonthCalendar1.SelectionStart), _
                                     DatePart(DateInterval.Month, MonthCalendar1.SelectionStart), 1), _
                         DateSerial(DatePart(DateInterval.Year, _
-                                    MonthCalendar1.SelectionEnd), _
-                                    DatePart(DateInterval.Month, MonthCalendar1.SelectionEnd) + 1, 0), _
+                                    MonthCalendar1.SelectionStart), _
+                                    DatePart(DateInterval.Month, MonthCalendar1.SelectionStart) + 1, 0), _
                             FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) + 2
 
         '１列目に日付を表示する
@@ -1005,6 +1015,9 @@ ERR:    If Not Err.Number = 0 Then
         Else
             e.HasMorePages = False ' 停止
         End If
+        fpen.Dispose()
+        fontTitle.Dispose()
+        fontText.Dispose()
 
     End Sub
 

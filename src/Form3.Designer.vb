@@ -137,7 +137,7 @@ Me.TextBox8.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Win
             Or System.Windows.Forms.AnchorStyles.Left), System.Windows.Forms.AnchorStyles)
 Me.TextBox8.ImeMode = System.Windows.Forms.ImeMode.[On]
 Me.TextBox8.Location = New System.Drawing.Point(6, 18)
-Me.TextBox8.MaxLength = 30
+Me.TextBox8.MaxLength = 32767
 Me.TextBox8.Multiline = True
 Me.TextBox8.Name = "TextBox8"
 Me.TextBox8.Size = New System.Drawing.Size(651, 340)
@@ -167,7 +167,7 @@ Me.TextBox9.Anchor = CType((((System.Windows.Forms.AnchorStyles.Top Or System.Wi
             Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
 Me.TextBox9.ImeMode = System.Windows.Forms.ImeMode.[On]
 Me.TextBox9.Location = New System.Drawing.Point(8, 398)
-Me.TextBox9.MaxLength = 30
+Me.TextBox9.MaxLength = 32767
 Me.TextBox9.Multiline = True
 Me.TextBox9.Name = "TextBox9"
 Me.TextBox9.Size = New System.Drawing.Size(309, 264)

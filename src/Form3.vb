@@ -316,7 +316,7 @@ Public Class Form3
             HistoryIndex = sender.SelectedCells(i).RowIndex
         Next
 
-        If DataGridView1.Rows.Item(HistoryIndex).Cells(1).Value <> "" Then
+        If HistoryIndex <> -1 AndAlso DataGridView1.Rows.Item(HistoryIndex).Cells(1).Value <> "" Then
 
             strXQuery = "select * from Prinorex.TRN_VisitorHistory where mbh_mb_cd = @mb_cd and mbh_d = @mbh_d "
             'コマンドオブジェクトを作成
@@ -519,7 +519,7 @@ perror:
         End If
 
         'ビジター名で検索
-        If flg = 0 And TextBox2.Text <> "" Then
+        If TextBox2.Text <> "" Then
             If flg = 0 Then                                                 '初検索
                 'SQL文
                 strXQuery = strXQuery & "where "
@@ -532,7 +532,7 @@ perror:
         End If
 
         'ビジター仮名で検索
-        If flg = 0 And TextBox3.Text <> "" Then
+        If TextBox3.Text <> "" Then
             If flg = 0 Then                                                 '初検索
                 'SQL文
                 strXQuery = strXQuery & "where "
@@ -545,7 +545,7 @@ perror:
         End If
 
         '性別（女性）で検索
-        If flg = 0 And RadioButton1.Checked = True Then                 'チェックマークで検索
+        If RadioButton1.Checked = True Then                 'チェックマークで検索
             If flg = 0 Then                                                 '初検索
                 'SQL文
                 strXQuery = strXQuery & "where "
@@ -558,7 +558,7 @@ perror:
         End If
 
         '性別（男性）で検索
-        If flg = 0 And RadioButton2.Checked = True Then                 'チェックマークで検索
+        If RadioButton2.Checked = True Then                 'チェックマークで検索
             If flg = 0 Then                                                 '初検索
                 'SQL文
                 strXQuery = strXQuery & "where "
@@ -571,7 +571,7 @@ perror:
         End If
 
         '地域で検索
-        If flg = 0 And ComboBox1.SelectedIndex <> -1 Then
+        If ComboBox1.SelectedIndex <> -1 Then
             If flg = 0 Then                                                 '初検索
                 'SQL文
                 strXQuery = strXQuery & "where "
@@ -586,7 +586,7 @@ perror:
         End If
 
         'お客さま住所で検索
-        If flg = 0 And TextBox4.Text <> "" Then
+        If TextBox4.Text <> "" Then
             If flg = 0 Then                                                 '初検索
                 'SQL文
                 strXQuery = strXQuery & "where "
@@ -599,7 +599,7 @@ perror:
         End If
 
         '郵便番号で検索
-        If flg = 0 And MaskedTextBox1.Text <> "   -" Then
+        If MaskedTextBox1.Text <> "   -" Then
             ' "   -" is the text of MaskedTextBox1 with nothing typed into mask 000-0000. If the
             ' mask changes, this literal and the matching ones in Button4 and Button5 must change
             ' too.
@@ -615,7 +615,7 @@ perror:
         End If
 
         'お客さま２で検索
-        If flg = 0 And TextBox5.Text <> "" Then
+        If TextBox5.Text <> "" Then
             If flg = 0 Then                                                 '初検索
                 'SQL文
                 strXQuery = strXQuery & "where "
@@ -628,7 +628,7 @@ perror:
         End If
 
         '生年月日で検索
-        If flg = 0 And MaskedTextBox2.Text <> "    /  /" Then
+        If MaskedTextBox2.Text <> "    /  /" Then
             If flg = 0 Then                                                 '初検索
                 'SQL文
                 strXQuery = strXQuery & "where "
@@ -641,7 +641,7 @@ perror:
         End If
 
         '電話番号で検索
-        If flg = 0 And MaskedTextBox3.Text <> "     -    -" Then
+        If MaskedTextBox3.Text <> "     -    -" Then
             ' "     -    -" is the empty text for mask 99900-9990-0000 in MaskedTextBox3.
             If flg = 0 Then                                                 '初検索
                 'SQL文
@@ -655,7 +655,7 @@ perror:
         End If
 
         '携帯番号で検索
-        If flg = 0 And MaskedTextBox4.Text <> "   -    -" Then
+        If MaskedTextBox4.Text <> "   -    -" Then
             If flg = 0 Then                                                 '初検索
                 'SQL文
                 strXQuery = strXQuery & "where "
@@ -668,7 +668,7 @@ perror:
         End If
 
         'Ｅメールアドレスで検索
-        If flg = 0 And TextBox7.Text <> "" Then
+        If TextBox7.Text <> "" Then
             If flg = 0 Then                                                 '初検索
                 'SQL文
                 strXQuery = strXQuery & "where "
@@ -681,7 +681,7 @@ perror:
         End If
 
         '髪質で検索
-        If flg = 0 And ComboBox2.SelectedIndex <> -1 Then
+        If ComboBox2.SelectedIndex <> -1 Then
             If flg = 0 Then                                                 '初検索
                 'SQL文
                 strXQuery = strXQuery & "where "
@@ -694,7 +694,7 @@ perror:
         End If
 
         '肌質で検索
-        If flg = 0 And ComboBox3.SelectedIndex <> -1 Then
+        If ComboBox3.SelectedIndex <> -1 Then
             If flg = 0 Then                                                 '初検索
                 'SQL文
                 strXQuery = strXQuery & "where "
@@ -707,7 +707,7 @@ perror:
         End If
 
         'アレルギーで検索
-        If flg = 0 And ComboBox4.SelectedIndex <> -1 Then
+        If ComboBox4.SelectedIndex <> -1 Then
             If flg = 0 Then                                                 '初検索
                 'SQL文
                 strXQuery = strXQuery & "where "
@@ -720,7 +720,7 @@ perror:
         End If
 
         '削除されたビジターで検索
-        If flg = 0 And CheckBox1.Checked = True Then
+        If CheckBox1.Checked = True Then
             If flg = 0 Then                                                 '初検索
                 'SQL文
                 strXQuery = strXQuery & "where "
@@ -1116,7 +1116,7 @@ perror:
         ' PrintDocument2 is used.
         If VisitorCode = "" Then
             ' PageCurrent starts at 0 and each PrintPage adds 1. With PageCounter 2 the preview
-            ' shows two pages, and these values are reset on every preview.
+            ' shows two pages; PageCurrent is reset for every print job (BeginPrint).
             PageCounter = 2
             PageCurrent = 0
             ' The last A4 entry found wins. Without one, the printer's default size stays.
@@ -1152,6 +1152,11 @@ perror:
         PrintPreviewDialog1.Height = 768
         PrintPreviewDialog1.ShowDialog()
 
+    End Sub
+
+    Private Sub PrintDocument_BeginPrint(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintEventArgs) Handles PrintDocument1.BeginPrint, PrintDocument2.BeginPrint
+        ' Every print job, the preview's and the printer's, starts again from the first page.
+        PageCurrent = 0
     End Sub
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
@@ -1202,6 +1207,8 @@ perror:
         Else
             e.HasMorePages = False
         End If
+        pen.Dispose()
+        Xfont.Dispose()
     End Sub
 
     Private Sub PrintDocument2_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument2.PrintPage
@@ -1274,6 +1281,9 @@ perror:
         Else
             e.HasMorePages = False
         End If
+        pen.Dispose()
+        Xfont.Dispose()
+        YFont.Dispose()
 
     End Sub
 

@@ -21,6 +21,11 @@ L0:
 
     Private Sub ListBox1Load()
 
+        ' The lists are cleared before the reader opens: clearing a selection runs
+        ' ListBox1_SelectedIndexChanged, which reads on the same connection.
+        ListBox1.Items.Clear()
+        ListBox2.Items.Clear()
+
         ' Only active rows (flag '0') are listed, and code '0000' is never listed. Rows deleted by
         ' Button3 stay in the table and are only hidden here.
         strXQuery = "select rt_cd,rt_nm from Prinorex.MST_Course where rt_cd != '0000' and rt_del_flg = '0' "
@@ -28,9 +33,6 @@ L0:
         SQL2cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL2cmd.Connection = SQL2cnn
         SQL2rdr = SQL2cmd.ExecuteReader
-
-        ListBox1.Items.Clear()
-        ListBox2.Items.Clear()
 
         ' ListBox2 is a hidden list of codes kept index-aligned with the names in ListBox1. Both
         ' lists must always be filled together and in the same order.
@@ -214,14 +216,15 @@ L0:
 
     Private Sub ListBox3Load()
 
+        ' Cleared before the reader opens, as in ListBox1Load.
+        ListBox3.Items.Clear()
+        ListBox4.Items.Clear()
+
         strXQuery = "select op_cd,op_nm from Prinorex.MST_Option where op_del_flg = '0' "
 
         SQL2cmd = New System.Data.SqlClient.SqlCommand(strXQuery)
         SQL2cmd.Connection = SQL2cnn
         SQL2rdr = SQL2cmd.ExecuteReader
-
-        ListBox3.Items.Clear()
-        ListBox4.Items.Clear()
 
         Do While SQL2rdr.Read()
             ListBox3.Items.Add(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_nm")))

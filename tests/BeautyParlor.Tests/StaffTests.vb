@@ -59,7 +59,7 @@ Public Class StaffTests
 
     <Fact>
     Public Sub ListShowsProfileAndTheMonthsShiftsAndFollowsTheMonth()
-        Db.Exec("insert into Prinorex.TBL_Staff (stf_cd,stf_name,stf_furigana,stf_nickname,stf_birthday,stf_del_flg) values ('0001','佐藤美紀','さとうみき','ミキ','1990/04/01','0')")
+        Db.Exec("insert into Prinorex.TBL_Staff (stf_cd,stf_name,stf_furigana,stf_nickname,stf_birthday,stf_del_flg) values ('0001','佐藤美紀','さとうみき','ミキ','1990/12/31','0')")
         Shop.Staff("0002", "ユイ")
         Shop.Shift("0001", Day10.ToString("yyyy/MM/dd"), "12:00", "15:00")
         ShowStaff()
@@ -67,7 +67,8 @@ Public Class StaffTests
         Assert.Equal({"ユイ", "ミキ"}, Ui.Eval(Function() Ui.Forms.Form2.ListBox1.Items.Cast(Of String)().ToArray()))
         Pick(1)
 
-        Assert.Equal({"ミキ", "佐藤美紀", "さとうみき", "1990/04/01", Date.Today.Year - 1990 & "歳"},
+        ' The age counts completed years: 1990/12/31 is reached only on the year's last day.
+        Assert.Equal({"ミキ", "佐藤美紀", "さとうみき", "1990/12/31", Date.Today.AddDays(1).Year - 1991 & "歳"},
                      Ui.Eval(Function() {Ui.Forms.Form2.TextBox1.Text, Ui.Forms.Form2.TextBox2.Text, Ui.Forms.Form2.TextBox3.Text, Ui.Forms.Form2.MaskedTextBox4.Text, Ui.Forms.Form2.TextBox5.Text}))
         Dim last = Day10.AddMonths(1).AddDays(-Day10.Day)
         Assert.Equal(last.Day + 1, Ui.Eval(Function() Ui.Forms.Form2.DataGridView1.RowCount))
@@ -80,6 +81,11 @@ Public Class StaffTests
         Month(Day10.AddMonths(1))
         Assert.Equal(Date.DaysInMonth(Day10.AddMonths(1).Year, Day10.AddMonths(1).Month) + 1, Ui.Eval(Function() Ui.Forms.Form2.DataGridView1.RowCount))
         Assert.Equal(Color.Empty, Cell(10, 3))
+
+        ' A selection over a month's end shows the month it starts in.
+        Ui.Run(Sub() Ui.Forms.Form2.MonthCalendar1.SelectionRange = New SelectionRange(last, last.AddDays(1)))
+        Assert.Equal(last.Day + 1, Ui.Eval(Function() Ui.Forms.Form2.DataGridView1.RowCount))
+        Assert.Equal(Color.LightGreen, Cell(10, 3))
     End Sub
 
     <Fact>
@@ -142,6 +148,17 @@ Public Class StaffTests
         Assert.Equal(New Object() {"0", "0", "0", "0"}, ShiftOf("0001").Skip(3).Take(4).ToArray())
         Assert.Equal(Color.LightGreen, Cell(10, 1))
         Assert.NotNull(OnBoard("ミキ"))
+
+        ' A drag down the next two days adds a shift on each.
+        Ui.Run(Sub()
+                   Dim grid = Ui.Forms.Form2.DataGridView1
+                   grid.ClearSelection()
+                   grid.Rows(11).Cells(3).Selected = True
+                   grid.Rows(12).Cells(3).Selected = True
+                   GetType(Control).GetMethod("OnMouseClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(grid, {New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0)})
+               End Sub)
+        Assert.Equal(3, Db.Scalar("select count(*) from Prinorex.TRN_ShiftHours where sft_del_flg = '0'"))
+        Assert.Equal({Color.LightGreen, Color.LightGreen}, {Cell(11, 1), Cell(12, 1)})
     End Sub
 
     <Fact>

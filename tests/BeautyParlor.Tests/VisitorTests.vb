@@ -40,6 +40,14 @@ Public Class VisitorTests
         Return Ui.Eval(Function() Ui.Forms.Form3.ListBox1.Items.Cast(Of String)().ToArray())
     End Function
 
+    ''' <summary>Types the text over a box's text, a character message for each key, as the keyboard does.</summary>
+    Private Shared Sub Type(ByVal box As TextBox, ByVal text As String)
+        box.SelectAll()
+        For Each c In text
+            GetType(TextBox).GetMethod("WndProc", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(box, {Message.Create(box.Handle, &H102, New IntPtr(AscW(c)), IntPtr.Zero)})
+        Next
+    End Sub
+
     ''' <summary>Clears the window with クリア, lets the action fill criteria, then presses the button.</summary>
     Private Shared Sub Press(ByVal button As Func(Of Button), ByVal fill As Action(Of Form3))
         Ui.Run(Sub()
@@ -79,7 +87,7 @@ Public Class VisitorTests
     End Sub
 
     <Fact>
-    Public Sub SearchUsesOnlyTheFirstCriterionFilledIn()
+    Public Sub SearchAppliesEveryCriterionFilledIn()
         Visitor("BP000001", "山田花子", "やまだはなこ")
         Visitor("BP000002", "鈴木一郎", "すずきいちろう")
         ShowVisitors()
@@ -87,7 +95,12 @@ Public Class VisitorTests
                                                      f.TextBox1.Text = "BP000002"
                                                      f.TextBox2.Text = "山田"
                                                  End Sub)
-        Assert.Equal({"鈴木一郎"}, Listed())
+        Assert.Empty(Listed())
+        Press(Function() Ui.Forms.Form3.Button1, Sub(f)
+                                                     f.TextBox1.Text = "BP00000"
+                                                     f.TextBox2.Text = "山田"
+                                                 End Sub)
+        Assert.Equal({"山田花子"}, Listed())
     End Sub
 
     <Fact>
@@ -107,6 +120,8 @@ Public Class VisitorTests
         Assert.Equal({"山田花子", "鈴木一郎"}, Listed())
     End Sub
 
+    Private Const Note As String = "香料に注意。カラー剤で頭皮に赤みが出たことがあるため、パッチテストを行うこと。"
+
     <Fact>
     Public Sub AddChangeDeleteAndClearVisitor()
         ' A deleted visitor under a later code than the row count: the new code follows it.
@@ -119,9 +134,9 @@ Public Class VisitorTests
                                                      f.ComboBox1.SelectedIndex = 12
                                                      f.MaskedTextBox2.Text = "1985/03/15"
                                                      f.MaskedTextBox4.Text = "090-1234-5678"
-                                                     f.TextBox8.Text = "香料に注意"
+                                                     Type(f.TextBox8, Note)
                                                  End Sub)
-        Assert.Equal(New Object() {"BP000006", "田中優子", "たなかゆうこ", "1", "12", New Date(1985, 3, 15), "090-1234-5678", "-1", "香料に注意", "0"},
+        Assert.Equal(New Object() {"BP000006", "田中優子", "たなかゆうこ", "1", "12", New Date(1985, 3, 15), "090-1234-5678", "-1", Note, "0"},
                      Db.Rows("select mb_cd,mb_name,mb_furigana,mb_sex,mb_area,mb_birthday,mb_cel,mb_hair,mb_notice,mb_del_flg from Prinorex.TBL_Visitor where mb_del_flg = '0'").Single())
         Assert.Equal({"田中優子"}, Listed())
 
@@ -157,14 +172,17 @@ Public Class VisitorTests
         Visit("BP000001", "2024/04/10 11:00:00", "")
         ShowVisitors()
         Pick(0)
+        ' A click beside the rows, before any visit is chosen.
+        Shop.Click(Function() Ui.Forms.Form3.DataGridView1, 0)
         Shop.Click(Function() Ui.Forms.Form3.DataGridView1, 0, 2)
         Assert.Equal("カラー希望", Ui.Eval(Function() Ui.Forms.Form3.TextBox9.Text))
+        Dim comment = "次回はパーマ。" & New String("ー"c, 40)
         Ui.Run(Sub()
-                   Ui.Forms.Form3.TextBox9.Text = "次回はパーマ"
+                   Type(Ui.Forms.Form3.TextBox9, comment)
                    Ui.Forms.Form3.Button6.PerformClick()
                End Sub)
-        Assert.Equal({"次回はパーマ", ""}, Db.Rows("select mbh_comment from Prinorex.TRN_VisitorHistory order by mbh_d").Select(Function(r) CStr(r(0))).ToArray())
-        Assert.Equal("次回はパーマ", Ui.Eval(Function() Ui.Forms.Form3.DataGridView1.Rows(0).Cells(2).Value))
+        Assert.Equal({comment, ""}, Db.Rows("select mbh_comment from Prinorex.TRN_VisitorHistory order by mbh_d").Select(Function(r) CStr(r(0))).ToArray())
+        Assert.Equal(comment, Ui.Eval(Function() Ui.Forms.Form3.DataGridView1.Rows(0).Cells(2).Value))
     End Sub
 
     <Fact>
@@ -183,6 +201,11 @@ Public Class VisitorTests
                                                  End Sub)
         Assert.Equal({"山田花子"}, Listed())
         Press(Function() Ui.Forms.Form3.Button1, Sub(f) f.CheckBox1.Checked = True)
+        Assert.Equal({"鈴木一郎"}, Listed())
+        Press(Function() Ui.Forms.Form3.Button1, Sub(f)
+                                                     f.TextBox3.Text = "すずき"
+                                                     f.CheckBox1.Checked = True
+                                                 End Sub)
         Assert.Equal({"鈴木一郎"}, Listed())
     End Sub
 
