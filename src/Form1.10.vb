@@ -99,7 +99,7 @@ Partial Public Class Form1
 
         ' The PrintPage handlers keep state in these fields across pages. Without the reset, a
         ' second preview would continue the page numbers and the total, and would skip opening the
-        ' course reader.
+        ' course reader. PrintDocument2 resets them again for each print job (BeginPrint).
         PageCurrent = 0
         SalesAmount = 0
         SessionCurrent = 1

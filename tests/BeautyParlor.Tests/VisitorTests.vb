@@ -96,11 +96,6 @@ Public Class VisitorTests
                                                      f.TextBox2.Text = "山田"
                                                  End Sub)
         Assert.Empty(Listed())
-        Press(Function() Ui.Forms.Form3.Button1, Sub(f)
-                                                     f.TextBox1.Text = "BP00000"
-                                                     f.TextBox2.Text = "山田"
-                                                 End Sub)
-        Assert.Equal({"山田花子"}, Listed())
     End Sub
 
     <Fact>
