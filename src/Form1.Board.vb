@@ -496,7 +496,7 @@ Partial Public Class Form1
                                 ' For a booking that is not cancelled, the upper row of the second
                                 ' covered slot is overwritten with the option name looked up by
                                 ' uri_op_cd.
-                                If SQL3rdr.GetValue(SQL3rdr.GetOrdinal("uri_status")) <> -1 And e = c + 1 Then
+                                If SQL3rdr.GetValue(SQL3rdr.GetOrdinal("uri_status")) <> RsrvStatus.Logical And e = c + 1 Then
                                     '                                   キャンセルではない
                                     strXQuery = "select op_nm from Prinorex.MST_Option where op_cd = @op_cd"
                                     SQL2cmd = New SqlCommand(strXQuery)
@@ -518,7 +518,7 @@ Partial Public Class Form1
                                 ' except -1 and 8 adds to CountTable(e), the per-slot total shown
                                 ' in row 1. The name cells take the color only when e is 2, or
                                 ' when e is 0 to 2 in the gray case, where they turn green.
-                                If SQL3rdr.GetValue(SQL3rdr.GetOrdinal("uri_status")) = -1 Then
+                                If SQL3rdr.GetValue(SQL3rdr.GetOrdinal("uri_status")) = RsrvStatus.Logical Then
                                     'キャンセルは空白
                                     DataGridView2.Rows(r * 2 + 2).Cells(e + 2).Style = CcellstyleCyan
                                     DataGridView2.Rows(r * 2 + 3).Cells(e + 2).Style = CcellstyleCyan
@@ -526,19 +526,19 @@ Partial Public Class Form1
                                         DataGridView2.Rows(r * 2 + 2).Cells(0).Style = CcellstyleCyan
                                         DataGridView2.Rows(r * 2 + 3).Cells(0).Style = CcellstyleCyan
                                     End If
-                                ElseIf SQL3rdr.GetValue(SQL3rdr.GetOrdinal("uri_status")) = 0 Then
+                                ElseIf SQL3rdr.GetValue(SQL3rdr.GetOrdinal("uri_status")) = RsrvStatus.Cancel Then
                                     'キャンセル待ちは赤
                                     DataGridView2.Rows(r * 2 + 2).Cells(e + 2).Style = CcellstyleRed
                                     DataGridView2.Rows(r * 2 + 3).Cells(e + 2).Style = CcellstyleRed
                                     CountTable(e) = CountTable(e) + 1
 
-                                ElseIf SQL3rdr.GetValue(SQL3rdr.GetOrdinal("uri_status")) = 1 Then
+                                ElseIf SQL3rdr.GetValue(SQL3rdr.GetOrdinal("uri_status")) = RsrvStatus.CancelAfterFixing Then
                                     'あってきたかどうか
                                     DataGridView2.Rows(r * 2 + 2).Cells(e + 2).Style = CcellstyleMagenta
                                     DataGridView2.Rows(r * 2 + 3).Cells(e + 2).Style = CcellstyleMagenta
                                     CountTable(e) = CountTable(e) + 1
 
-                                ElseIf SQL3rdr.GetValue(SQL3rdr.GetOrdinal("uri_status")) = 2 Then
+                                ElseIf SQL3rdr.GetValue(SQL3rdr.GetOrdinal("uri_status")) = RsrvStatus.Completion Then
                                     '完了かどうか
                                     DataGridView2.Rows(r * 2 + 2).Cells(e + 2).Style = CcellstyleYellow
                                     DataGridView2.Rows(r * 2 + 3).Cells(e + 2).Style = CcellstyleYellow
@@ -548,7 +548,7 @@ Partial Public Class Form1
                                         DataGridView2.Rows(r * 2 + 3).Cells(0).Style = CcellstyleYellow
                                     End If
 
-                                ElseIf SQL3rdr.GetValue(SQL3rdr.GetOrdinal("uri_status")) = 3 Then
+                                ElseIf SQL3rdr.GetValue(SQL3rdr.GetOrdinal("uri_status")) = RsrvStatus.PointCard Then
                                     '何もしなければ、さらに処方行ったかどうか
                                     DataGridView2.Rows(r * 2 + 2).Cells(e + 2).Style = CcellstyleGreen
                                     DataGridView2.Rows(r * 2 + 3).Cells(e + 2).Style = CcellstyleGreen
@@ -614,7 +614,7 @@ Partial Public Class Form1
         'フォーカスのあるセルが無いと管理が困難になる
         DataGridView2.CurrentCell = Nothing
 
-        DataGridSelectSatrt()
+        DataGridSelectStart()
 
     End Sub
 

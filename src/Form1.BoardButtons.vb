@@ -2,37 +2,30 @@ Partial Public Class Form1
     Inherits System.Windows.Forms.Form
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
-        Dim RtnCode As Int32
-        Dim dblPerson As Long
+        Dim BlockTime As Int32
+        Dim LedgerCode As Long
         ' Blocks the selected free slots. It needs at least one slot and a day that is not
         ' negative in DayNowPastFuture, else it beeps.
         If CountRsrv > 0 And ProcFlag = 1 And DayNowPastFuture >= 0 Then
-            strXQuery = "select count(*) from Prinorex.TRN_SalesDetails"
-            SQL3cmd = New SqlClient.SqlCommand(strXQuery)
-            SQL3cmd.Connection = SQL3cnn
-            If SQL3cmd.ExecuteScalar <> 0 Then
-                Dim TempCount As Int32 = SQL3cmd.ExecuteScalar + 1
-            End If
-            SQL3cmd.Dispose()
             strXQuery = "select rt_cd, rt_time from Prinorex.MST_Course where rt_cd = '0000'"
             SQL3cmd = New SqlClient.SqlCommand(strXQuery)
             SQL3cmd.Connection = SQL3cnn
             SQL3rdr = SQL3cmd.ExecuteReader
             ' The block length in minutes comes from course '0000'. If that row is missing,
-            ' RtnCode stays 0 and each block ends at its start time.
-            If SQL3rdr.Read Then RtnCode = CType(SQL3rdr.GetValue(SQL3rdr.GetOrdinal("rt_time")), Int32)
+            ' BlockTime stays 0 and each block ends at its start time.
+            If SQL3rdr.Read Then BlockTime = CType(SQL3rdr.GetValue(SQL3rdr.GetOrdinal("rt_time")), Int32)
             SQL3rdr.Close()
             SQL3cmd.Dispose()
             For i = 0 To CountRsrv - 1
                 Randomize()
                 ' Rnd is in [0,1), so the block id is an integer from 0 to 100000000. It is stored
                 ' as text in uri_ld_cd.
-                dblPerson = CLng(Rnd() * 100000000)
+                LedgerCode = CLng(Rnd() * 100000000)
                 ' The undo for this block matches its random id, date and staff, so it
                 ' soft-deletes only the rows inserted here.
-                UndoBuffer(i) = "update Prinorex.TRN_SalesDetails set uri_del_flg = '1' where uri_ld_cd = '" & CType(dblPerson, String) & _
+                UndoBuffer(i) = "update Prinorex.TRN_SalesDetails set uri_del_flg = '1' where uri_ld_cd = '" & LedgerCode & _
                                 "' and uri_del_flg = '0' and uri_d = '" & FormatDateTime(ForwardDate, DateFormat.ShortDate) & _
-                                "' and uri_stf_cd = '" & SqlStringLiteral(RsrvStaff(i)) & "'"
+                                "' and uri_stf_cd = '" & SqlLiteral(RsrvStaff(i)) & "'"
                 ' This empty entry stops the undo loop after the last block. The next slot
                 ' overwrites it.
                 UndoBuffer(i + 1) = ""
@@ -42,7 +35,7 @@ Partial Public Class Form1
                 strXQuery = strXQuery & FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & RsrvTime(i) & "' , '"
                 ' ParseExact needs the short date to format as yyyy/MM/dd, else it throws.
                 ' Example: start 10:00 and rt_time 30 give end 10:30:00.
-                strXQuery = strXQuery & DateAdd(DateInterval.Minute, RtnCode, Date.ParseExact(FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & RsrvTime(i) & ":00", "yyyy/MM/dd HH:mm:ss", Nothing)).ToString("yyyy/MM/dd HH:mm:ss") & "' , "
+                strXQuery = strXQuery & DateAdd(DateInterval.Minute, BlockTime, Date.ParseExact(FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & RsrvTime(i) & ":00", "yyyy/MM/dd HH:mm:ss", Nothing)).ToString("yyyy/MM/dd HH:mm:ss") & "' , "
                 ' A blocked slot is a row with status -1, course '0000', room '-1' and empty
                 ' customer fields.
                 strXQuery = strXQuery & "-1 , "
@@ -55,7 +48,7 @@ Partial Public Class Form1
                 strXQuery = strXQuery & "' , '"
                 strXQuery = strXQuery & "' , '"
                 strXQuery = strXQuery & "' , '"
-                strXQuery = strXQuery & CType(dblPerson, String) & "' , "
+                strXQuery = strXQuery & LedgerCode & "' , "
                 strXQuery = strXQuery & "0 , "
                 strXQuery = strXQuery & "0 , "
                 strXQuery = strXQuery & "0 , "
@@ -65,7 +58,7 @@ Partial Public Class Form1
                 strXQuery = strXQuery & "0 , "
                 strXQuery = strXQuery & "0 , '"
                 strXQuery = strXQuery & "0' , "
-                strXQuery = strXQuery & CType(ManagerCd, String) & " )"
+                strXQuery = strXQuery & ManagerCd & " )"
                 SQL3cmd = New SqlClient.SqlCommand(strXQuery)
                 SQL3cmd.Connection = SQL3cnn
                 ' If the staff code is Nothing, an empty string is sent, because AddWithValue
@@ -104,14 +97,13 @@ Partial Public Class Form1
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         Dim CountIDCD As Int32
-        Dim RtnCode As String
         Dim StatCode As Int32
         Dim datSDT As DateTime
         Dim datEDT As DateTime
         ' Cancels the booking under the cursor. Every row sharing its uri_ld_cd on either date
         ' counts as one group.
         If (PositionRsrv > 0 And CountRsrv = 1 And ProcFlag = 2) And DayNowPastFuture >= 0 Then
-            strXQuery = "select count(*) from Prinorex.TRN_SalesDetails where uri_del_flg = '0' and uri_ld_cd = " & CType(PositionRsrv, String) & _
+            strXQuery = "select count(*) from Prinorex.TRN_SalesDetails where uri_del_flg = '0' and uri_ld_cd = " & PositionRsrv & _
                         " and ( uri_d = '" & FormatDateTime(ForwardDate, DateFormat.ShortDate) & _
                         "' or uri_d = '" & FormatDateTime(BackwardDate, DateFormat.ShortDate) & "' )"
             SQL2cmd = New SqlClient.SqlCommand(strXQuery)
@@ -120,7 +112,7 @@ Partial Public Class Form1
                 CountIDCD = SQL2cmd.ExecuteScalar
             End If
             SQL2cmd.Dispose()
-            strXQuery = "select uri_rt_cd,uri_status from Prinorex.TRN_SalesDetails where uri_del_flg = '0' and uri_ld_cd = " & CType(PositionRsrv, String) & _
+            strXQuery = "select uri_rt_cd,uri_status from Prinorex.TRN_SalesDetails where uri_del_flg = '0' and uri_ld_cd = " & PositionRsrv & _
                         " and ( uri_d = '" & FormatDateTime(ForwardDate, DateFormat.ShortDate) & _
                         "' or uri_d = '" & FormatDateTime(BackwardDate, DateFormat.ShortDate) & "' )"
             SQL2cmd = New SqlClient.SqlCommand(strXQuery)
@@ -129,7 +121,6 @@ Partial Public Class Form1
             ' Only the first row's status is read. A status of 2 or more refuses the cancel with a
             ' beep.
             If SQL2rdr.Read Then
-                RtnCode = CType(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_rt_cd")), String)
                 StatCode = CType(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_status")), Int32)
             End If
             SQL2rdr.Close()
@@ -138,8 +129,8 @@ Partial Public Class Form1
                 If CountIDCD = 1 Then   'IDが１件しか無い
                     ' The undo statement is stored before the soft delete runs. Rows are flagged,
                     ' never removed.
-                    UndoBuffer(0) = "update Prinorex.TRN_SalesDetails set uri_del_flg = '0' where uri_del_flg = '1' and uri_ld_cd = " & CType(PositionRsrv, String) & " and ( uri_d = '" & FormatDateTime(ForwardDate, DateFormat.ShortDate) & "' or uri_d = '" & FormatDateTime(BackwardDate, DateFormat.ShortDate) & "' )"
-                    strXQuery = "update Prinorex.TRN_SalesDetails set uri_del_flg = '1' where uri_del_flg = '0' and uri_ld_cd = " & CType(PositionRsrv, String) & " and ( uri_d = '" & FormatDateTime(ForwardDate, DateFormat.ShortDate) & "' or uri_d = '" & FormatDateTime(BackwardDate, DateFormat.ShortDate) & "' )"
+                    UndoBuffer(0) = "update Prinorex.TRN_SalesDetails set uri_del_flg = '0' where uri_del_flg = '1' and uri_ld_cd = " & PositionRsrv & " and ( uri_d = '" & FormatDateTime(ForwardDate, DateFormat.ShortDate) & "' or uri_d = '" & FormatDateTime(BackwardDate, DateFormat.ShortDate) & "' )"
+                    strXQuery = "update Prinorex.TRN_SalesDetails set uri_del_flg = '1' where uri_del_flg = '0' and uri_ld_cd = " & PositionRsrv & " and ( uri_d = '" & FormatDateTime(ForwardDate, DateFormat.ShortDate) & "' or uri_d = '" & FormatDateTime(BackwardDate, DateFormat.ShortDate) & "' )"
                     SQL3cmd = New SqlClient.SqlCommand(strXQuery)
                     SQL3cmd.Connection = SQL3cnn
                     SQL3cmd.ExecuteNonQuery()
@@ -150,8 +141,8 @@ Partial Public Class Form1
                     If MsgBox(vbCrLf & "この予約は複数人の団体で登録されています。" & vbCrLf & _
                                "一括で取り消しますか？" & vbCrLf, MsgBoxStyle.YesNo, "BeautyParlor") = MsgBoxResult.Yes Then
                         'すべてのリレーション取消し処理
-                        UndoBuffer(0) = "update Prinorex.TRN_SalesDetails set uri_del_flg = '0' where uri_del_flg = '1' and uri_ld_cd = " & CType(PositionRsrv, String) & " and ( uri_d = '" & FormatDateTime(ForwardDate, DateFormat.ShortDate) & "' or uri_d = '" & FormatDateTime(BackwardDate, DateFormat.ShortDate) & "' )"
-                        strXQuery = "update Prinorex.TRN_SalesDetails set uri_del_flg = '1' where uri_del_flg = '0' and uri_ld_cd = " & CType(PositionRsrv, String) & " and ( uri_d = '" & FormatDateTime(ForwardDate, DateFormat.ShortDate) & "' or uri_d = '" & FormatDateTime(BackwardDate, DateFormat.ShortDate) & "' )"
+                        UndoBuffer(0) = "update Prinorex.TRN_SalesDetails set uri_del_flg = '0' where uri_del_flg = '1' and uri_ld_cd = " & PositionRsrv & " and ( uri_d = '" & FormatDateTime(ForwardDate, DateFormat.ShortDate) & "' or uri_d = '" & FormatDateTime(BackwardDate, DateFormat.ShortDate) & "' )"
+                        strXQuery = "update Prinorex.TRN_SalesDetails set uri_del_flg = '1' where uri_del_flg = '0' and uri_ld_cd = " & PositionRsrv & " and ( uri_d = '" & FormatDateTime(ForwardDate, DateFormat.ShortDate) & "' or uri_d = '" & FormatDateTime(BackwardDate, DateFormat.ShortDate) & "' )"
                         SQL3cmd = New SqlClient.SqlCommand(strXQuery)
                         SQL3cmd.Connection = SQL3cnn
                         SQL3cmd.ExecuteNonQuery()
@@ -162,8 +153,8 @@ Partial Public Class Form1
                         ' cancelled. Example: 10:00:00 to 10:09:00. A row matches if either end of
                         ' the window lies within its start and end.
                         datEDT = DateAdd(DateInterval.Minute, 9, datSDT)
-                        UndoBuffer(0) = "update Prinorex.TRN_SalesDetails set uri_del_flg = '0' where uri_del_flg = '1' and uri_ld_cd = " & CType(PositionRsrv, String) & " and uri_stf_cd = '" & SqlStringLiteral(RsrvStaffExec) & "' and ((uri_start <= '" & datSDT.ToString("yyyy/MM/dd HH:mm:ss") & "' and '" & datSDT.ToString("yyyy/MM/dd HH:mm:ss") & "' <= uri_end) or (uri_start <= '" & datEDT.ToString("yyyy/MM/dd HH:mm:ss") & "' and '" & datEDT.ToString("yyyy/MM/dd HH:mm:ss") & "' <= uri_end)) "
-                        strXQuery = "update Prinorex.TRN_SalesDetails set uri_del_flg = '1' where uri_del_flg = '0' and uri_ld_cd = " & CType(PositionRsrv, String) & " and uri_stf_cd = @StaffCd and ((uri_start <= '" & datSDT.ToString("yyyy/MM/dd HH:mm:ss") & "' and '" & datSDT.ToString("yyyy/MM/dd HH:mm:ss") & "' <= uri_end) or (uri_start <= '" & datEDT.ToString("yyyy/MM/dd HH:mm:ss") & "' and '" & datEDT.ToString("yyyy/MM/dd HH:mm:ss") & "' <= uri_end)) "
+                        UndoBuffer(0) = "update Prinorex.TRN_SalesDetails set uri_del_flg = '0' where uri_del_flg = '1' and uri_ld_cd = " & PositionRsrv & " and uri_stf_cd = '" & SqlLiteral(RsrvStaffExec) & "' and ((uri_start <= '" & datSDT.ToString("yyyy/MM/dd HH:mm:ss") & "' and '" & datSDT.ToString("yyyy/MM/dd HH:mm:ss") & "' <= uri_end) or (uri_start <= '" & datEDT.ToString("yyyy/MM/dd HH:mm:ss") & "' and '" & datEDT.ToString("yyyy/MM/dd HH:mm:ss") & "' <= uri_end)) "
+                        strXQuery = "update Prinorex.TRN_SalesDetails set uri_del_flg = '1' where uri_del_flg = '0' and uri_ld_cd = " & PositionRsrv & " and uri_stf_cd = @StaffCd and ((uri_start <= '" & datSDT.ToString("yyyy/MM/dd HH:mm:ss") & "' and '" & datSDT.ToString("yyyy/MM/dd HH:mm:ss") & "' <= uri_end) or (uri_start <= '" & datEDT.ToString("yyyy/MM/dd HH:mm:ss") & "' and '" & datEDT.ToString("yyyy/MM/dd HH:mm:ss") & "' <= uri_end)) "
                         SQL3cmd = New SqlClient.SqlCommand(strXQuery)
                         SQL3cmd.Connection = SQL3cnn
                         SQL3cmd.Parameters.AddWithValue("@StaffCd", If(RsrvStaffExec, ""))
@@ -219,11 +210,5 @@ Partial Public Class Form1
         DataGrid2Load()
         VirtualDate = 0
     End Sub
-
-    Private Function SqlStringLiteral(ByVal value As String) As String
-        ' Doubles single quotes so the value can sit inside a '...' literal. Nothing becomes
-        ' empty. Example: ab'c becomes ab''c.
-        Return If(value, "").Replace("'", "''")
-    End Function
 
 End Class

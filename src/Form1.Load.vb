@@ -21,7 +21,7 @@ Partial Public Class Form1
         ' ErrCode can only be set here by a failure in creating or opening the server connection
         ' just above.
         If ErrCode <> 0 Then
-            MsgBox("実行環境の整備が完了していません。", 0, "BeautyParlor")
+            MsgBox("実行環境の整備が完了していません。", MsgBoxStyle.OkOnly, "BeautyParlor")
             End
         End If
 
@@ -100,7 +100,7 @@ Partial Public Class Form1
         SQL3cmd = New SqlCommand(strXQuery)
         SQL3cmd.Connection = SQL3cnn
         ' 1320 minutes (22:00) is used when the table is empty and max returns null.
-        Dim lwTMaxtime As Integer = 1200 + 120
+        Dim lwTMaxtime As Integer = 1320
         If Not IsDBNull(SQL3cmd.ExecuteScalar) Then lwTMaxtime = CInt(SQL3cmd.ExecuteScalar)
         Form2.MaskedTextBox8.Text = Format(lwTMaxtime \ 60, "00") & _
                                     ":" & _
@@ -121,7 +121,7 @@ Partial Public Class Form1
 
 L0:
         If Err.Number <> 0 Then
-            MsgBox(Err.Description, 0, "BeautyParlor")
+            MsgBox(Err.Description, MsgBoxStyle.OkOnly, "BeautyParlor")
             ErrCode = Err.Number
             Err.Clear()
         End If

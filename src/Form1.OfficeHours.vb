@@ -13,9 +13,8 @@ Partial Public Class Form1
     '　実行
     '***************************************
     Private Sub 実行ToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 実行ToolStripMenuItem.Click
-        Dim i As Integer
-        Dim t1Str, t2Str, tWork As Integer
-        Dim tObj As Regex = New Regex("\d+")
+        Dim tOpen, tClose, tInterval As Integer
+        Dim tDigits As Regex = New Regex("\d+")
         Dim tMatch As Match
         ToolStripTextBox1.Text = Trim(ToolStripTextBox1.Text)
         ToolStripTextBox2.Text = Trim(ToolStripTextBox2.Text)
@@ -38,31 +37,31 @@ Partial Public Class Form1
         ' Both times reach Form2 before the interval is checked.
         Form2.MaskedTextBox7.Text = ToolStripTextBox1.Text
         Form2.MaskedTextBox8.Text = ToolStripTextBox2.Text
-        tMatch = tObj.Match(ToolStripTextBox1.Text)
+        tMatch = tDigits.Match(ToolStripTextBox1.Text)
         If tMatch.Success Then
-            t1Str = CInt(tMatch.Value) * 60
+            tOpen = CInt(tMatch.Value) * 60
             tMatch = tMatch.NextMatch
             If tMatch.Success Then
-                t1Str = t1Str + CInt(tMatch.Value)
+                tOpen = tOpen + CInt(tMatch.Value)
             End If
         End If
-        tMatch = tObj.Match(ToolStripTextBox2.Text)
+        tMatch = tDigits.Match(ToolStripTextBox2.Text)
         If tMatch.Success Then
-            t2Str = CInt(tMatch.Value) * 60
+            tClose = CInt(tMatch.Value) * 60
             tMatch = tMatch.NextMatch
             If tMatch.Success Then
-                t2Str = t2Str + CInt(tMatch.Value)
+                tClose = tClose + CInt(tMatch.Value)
             End If
         End If
-        tMatch = tObj.Match(ToolStripTextBox3.Text)
+        tMatch = tDigits.Match(ToolStripTextBox3.Text)
         If tMatch.Success Then
-            tWork = CInt(tMatch.Value) * 60
+            tInterval = CInt(tMatch.Value) * 60
             tMatch = tMatch.NextMatch
             If tMatch.Success Then
-                tWork = tWork + CInt(tMatch.Value)
+                tInterval = tInterval + CInt(tMatch.Value)
                 ' The format check guarantees both matches, so the step is always at least ten and
                 ' the loop always advances.
-                If tWork < 10 Then
+                If tInterval < 10 Then
                     ToolStripTextBox3.Text = "00:10"
                     Call MsgBox("時間間隔の指定は１０分以上です。", MsgBoxStyle.OkOnly, "BeautyParlor")
                     Exit Sub
@@ -85,25 +84,23 @@ Partial Public Class Form1
         SQL1cmd.ExecuteNonQuery()
         SQL1cmd.Dispose()
 
-        i = 1
         ' The loop includes the closing time itself; 10:00 to 22:00 at 15 minutes gives 600 to
         ' 1320, 49 rows. If closing is earlier than opening, no rows are written and the table
         ' stays empty.
-        For tWork2 As Integer = t1Str To t2Str Step tWork
+        For tSpan As Integer = tOpen To tClose Step tInterval
 
             ' oh_time is HH:mm with a leading zero on the hour and oh_span holds minutes since
             ' midnight, e.g. 555 gives '09:15', 555.
-            strXQuery = "INSERT INTO Prinorex.MST_OfficeHours (oh_time,oh_span,oh_flg) VALUES ('" & Format(tWork2 \ 60, "00") & ":" & Format(tWork2 Mod 60, "00") & "'," & tWork2 & ",0);"
+            strXQuery = "INSERT INTO Prinorex.MST_OfficeHours (oh_time,oh_span,oh_flg) VALUES ('" & Format(tSpan \ 60, "00") & ":" & Format(tSpan Mod 60, "00") & "'," & tSpan & ",0);"
             SQL1cmd = New SqlCommand(strXQuery)
             SQL1cmd.Connection = SQL1cnn
             SQL1cmd.ExecuteNonQuery()
             SQL1cmd.Dispose()
 
-            ' This reduces to tWork2 / t2Str * 100, so the bar starts at the open/close ratio
+            ' This reduces to tSpan / tClose * 100, so the bar starts at the open/close ratio
             ' (600/1320 is about 45), not zero.
-            Dialog3.ProgressBar1.Value = (tWork2 / tWork / (t2Str / tWork)) * 100
-            i = i + 1
-        Next tWork2
+            Dialog3.ProgressBar1.Value = (tSpan / tInterval / (tClose / tInterval)) * 100
+        Next tSpan
 
         Dialog3.ProgressBar1.Value = 100
 

@@ -16,7 +16,7 @@ Partial Public Class Form1
         Return CStr(value).Replace("'", "''")
     End Function
 
-    Public Sub DataGridSelectSatrt()
+    Public Sub DataGridSelectStart()
         ' ReDim Preserve can change only the last dimension of a two-dimensional array, so once
         ' set the first dimension must stay at 257 entries.
         ReDim Preserve RsrvTable(256, 256)
@@ -37,14 +37,9 @@ Partial Public Class Form1
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
 
         Dim Counter As Integer               '部屋の表示を更新する
-        Dim DateStart As String
-        Dim DateEnd As String
-        Dim DateSaveStart As String
-        Dim DateSaveEnd As String
         Dim DateDiffCounter As Long
         Dim hourD As Integer
         Dim minD As Integer
-        Dim secD As Integer
         Dim RoomStaffUse As String
 
         ' Rooms 0 to 63 are scanned; room n owns columns 2n and 2n+1 in rows 0 to 4 of
@@ -165,10 +160,6 @@ Partial Public Class Form1
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles 予約Button1.Click
 
-        Dim DateStart As DateTime
-        Dim DateEnd As DateTime
-        Dim RoomTime As Integer
-        Dim RsrvTime As String
 
         ' Any non-negative DayNowPastFuture is accepted here, while the free-slot search and the
         ' session start require exactly 0.
@@ -190,17 +181,8 @@ Partial Public Class Form1
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click '空き捜しビュウのＯＫボタン
 
-        Dim DateStart As DateTime
-        Dim DateEnd As DateTime
         Dim DateKey As DateTime
         Dim DateKey10 As DateTime
-        Dim CheckRsrvEnd As DateTime
-        Dim CheckRsrvStatus As Integer
-        Dim RoomTime As Integer
-        Dim ResultCheck As Integer
-        Dim RsrvTime As String
-        Dim WndText As String
-        Dim CheckStaff As String
 
         ' Preserve keeps the existing staff entries while making sure index 256 exists.
         ReDim Preserve RsrvStaff(256)
@@ -277,17 +259,8 @@ Partial Public Class Form1
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
 
-        Dim DateStart As DateTime
-        Dim DateEnd As DateTime
         Dim DateKey As DateTime
         Dim DateKey10 As DateTime
-        Dim SaveEnd As Date
-        Dim SaveStart As Date
-        Dim RoomTime As Integer
-        Dim ResultCheck As Integer
-        Dim RsrvTime As String
-        Dim WndText As String
-        Dim CheckStaff As String
         Dim CheckRoomCd As String
         Dim CheckRoomStart As String
         Dim CheckRoomEnd As String

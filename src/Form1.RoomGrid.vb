@@ -18,7 +18,7 @@ Partial Public Class Form1
 
     Public Sub DataGrid1Load()
 
-        Dim CrsLt As Integer
+        Dim RoomCd As Integer
         Dim Mnt As Long
 
         ' These arrays are indexed by room code, so a room code above 64 throws here.
@@ -63,15 +63,15 @@ Partial Public Class Form1
             ' current room.
             Ccount = 0
             Do While SQL1rdr.Read
-                DataGridView1.Columns(CInt(Ccount)).Resizable = DataGridViewTriState.False
-                DataGridView1.Columns(CInt(Ccount + 1)).Resizable = DataGridViewTriState.False
-                DataGridView1.Columns(CInt(Ccount + 1)).DividerWidth = 2
-                DataGridView1.Columns(CInt(Ccount)).Width = CInt(SQL1rdr.GetValue(SQL1rdr.GetOrdinal("rm_sz1")))
-                DataGridView1.Rows(0).Cells(CInt(Ccount)).Value = SQL1rdr.GetValue(SQL1rdr.GetOrdinal("rm_nm"))
-                DataGridView1.Rows(0).Cells(CInt(Ccount)).Style = CcellstyleWhite
-                DataGridView1.Columns(CInt(Ccount + 1)).Width = CInt(SQL1rdr.GetValue(SQL1rdr.GetOrdinal("rm_sz2")))
+                DataGridView1.Columns(Ccount).Resizable = DataGridViewTriState.False
+                DataGridView1.Columns(Ccount + 1).Resizable = DataGridViewTriState.False
+                DataGridView1.Columns(Ccount + 1).DividerWidth = 2
+                DataGridView1.Columns(Ccount).Width = CInt(SQL1rdr.GetValue(SQL1rdr.GetOrdinal("rm_sz1")))
+                DataGridView1.Rows(0).Cells(Ccount).Value = SQL1rdr.GetValue(SQL1rdr.GetOrdinal("rm_nm"))
+                DataGridView1.Rows(0).Cells(Ccount).Style = CcellstyleWhite
+                DataGridView1.Columns(Ccount + 1).Width = CInt(SQL1rdr.GetValue(SQL1rdr.GetOrdinal("rm_sz2")))
                 ' The odd column of row 0 is blanked here and later takes the course name.
-                DataGridView1.Rows(0).Cells(CInt(Ccount + 1)).Value = DBNull.Value
+                DataGridView1.Rows(0).Cells(Ccount + 1).Value = DBNull.Value
                 Ccount += 2
             Loop
         End If
@@ -87,7 +87,7 @@ Partial Public Class Form1
         SQL1cmd.Parameters.AddWithValue("@uri_d", FormatDateTime(ForwardDate, DateFormat.ShortDate))
         SQL1rdr = SQL1cmd.ExecuteReader()
         Do While SQL1rdr.Read
-            CrsLt = CInt(SQL1rdr.GetValue(SQL1rdr.GetOrdinal("uri_rm_cd")))
+            RoomCd = CInt(SQL1rdr.GetValue(SQL1rdr.GetOrdinal("uri_rm_cd")))
 
             strXQuery = "select rt_nm from Prinorex.MST_Course where rt_cd = @rt_cd"
             ' SQL2 runs on its own connection because SQL1rdr stays open on SQL1cnn for the whole
@@ -101,11 +101,11 @@ Partial Public Class Form1
                     ' Each room takes two grid columns, so room code N fills columns N*2 and
                     ' N*2+1. For example, room code 3 uses columns 6 and 7. This only lines up
                     ' when room codes count from 0 in the same order as the MST_Room rows.
-                    DataGridView1.Rows(0).Cells(CrsLt * 2 + 1).Value = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_nm"))
+                    DataGridView1.Rows(0).Cells(RoomCd * 2 + 1).Value = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_nm"))
                 Else
                     ' An extension count is shown multiplied by 10. For example, a count of 2
                     ' appends "+20" to the course name.
-                    DataGridView1.Rows(0).Cells(CrsLt * 2 + 1).Value = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_nm")) & "+" & (SQL1rdr.GetDecimal(SQL1rdr.GetOrdinal("uri_encho_cnt")) * 10)
+                    DataGridView1.Rows(0).Cells(RoomCd * 2 + 1).Value = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_nm")) & "+" & (SQL1rdr.GetDecimal(SQL1rdr.GetOrdinal("uri_encho_cnt")) * 10)
                 End If
             End If
             SQL2rdr.Close()
@@ -118,9 +118,9 @@ Partial Public Class Form1
             SQL2rdr = SQL2cmd.ExecuteReader()
             If SQL2rdr.Read Then
                 If SQL1rdr.GetValue(SQL1rdr.GetOrdinal("uri_encho_cnt")) = 0 Then
-                    DataGridView1.Rows(1).Cells(CrsLt * 2 + 1).Value = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_nm"))
+                    DataGridView1.Rows(1).Cells(RoomCd * 2 + 1).Value = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_nm"))
                 Else
-                    DataGridView1.Rows(1).Cells(CrsLt * 2 + 1).Value = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_nm")) & "+" & (SQL1rdr.GetDecimal(SQL1rdr.GetOrdinal("uri_encho_cnt")) * 10)
+                    DataGridView1.Rows(1).Cells(RoomCd * 2 + 1).Value = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_nm")) & "+" & (SQL1rdr.GetDecimal(SQL1rdr.GetOrdinal("uri_encho_cnt")) * 10)
                 End If
             End If
             SQL2rdr.Close()
@@ -132,59 +132,59 @@ Partial Public Class Form1
             SQL2cmd.Parameters.AddWithValue("@stf_cd", Convert.ToString(SQL1rdr.GetValue(SQL1rdr.GetOrdinal("uri_stf_cd"))))
             SQL2rdr = SQL2cmd.ExecuteReader()
             If SQL2rdr.Read Then
-                DataGridView1.Rows(1).Cells(CrsLt * 2).Value = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("stf_name"))
+                DataGridView1.Rows(1).Cells(RoomCd * 2).Value = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("stf_name"))
             End If
             SQL2rdr.Close()
             SQL2cmd.Dispose()
 
-            DataGridView1.Rows(4).Cells(CrsLt * 2).Value = SQL1rdr.GetValue(SQL1rdr.GetOrdinal("uri_mb_nm"))
+            DataGridView1.Rows(4).Cells(RoomCd * 2).Value = SQL1rdr.GetValue(SQL1rdr.GetOrdinal("uri_mb_nm"))
             Select Case SQL1rdr.GetValue(SQL1rdr.GetOrdinal("uri_status"))
                 Case 2 'スタンバイ
-                    DataGridView1.Rows(0).Cells(CInt(CrsLt * 2)).Style = CcellstyleYellow
-                    DataGridView1.Rows(4).Cells(CInt(CrsLt * 2 + 1)).Value = "スタンバイ"
+                    DataGridView1.Rows(0).Cells(RoomCd * 2).Style = CcellstyleYellow
+                    DataGridView1.Rows(4).Cells(RoomCd * 2 + 1).Value = "スタンバイ"
                 Case 3 'お上がり中
 
                     ' Minutes left until uri_end. At 5 or fewer the room cell turns red, otherwise
                     ' green.
                     Mnt = DateDiff(DateInterval.Minute, Now, Date.Parse(SQL1rdr.GetValue(SQL1rdr.GetOrdinal("uri_end"))))
                     If Mnt <= 5 Then
-                        DataGridView1.Rows(0).Cells(CInt(CrsLt * 2)).Style = CcellstyleRed
+                        DataGridView1.Rows(0).Cells(RoomCd * 2).Style = CcellstyleRed
                     Else
-                        DataGridView1.Rows(0).Cells(CInt(CrsLt * 2)).Style = CcellstyleGreen
+                        DataGridView1.Rows(0).Cells(RoomCd * 2).Style = CcellstyleGreen
                     End If
                     If Mnt <= 0 Then
-                        DataGridView1.Rows(4).Cells(CInt(CrsLt * 2 + 1)).Style = CcellstyleWhiteCharRed
+                        DataGridView1.Rows(4).Cells(RoomCd * 2 + 1).Style = CcellstyleWhiteCharRed
                         Mnt = 1440 - Mnt 'Mntがマイナスの時1440を加算して表示
                     Else
-                        DataGridView1.Rows(4).Cells(CInt(CrsLt * 2 + 1)).Style = CcellstyleWhite
+                        DataGridView1.Rows(4).Cells(RoomCd * 2 + 1).Style = CcellstyleWhite
                     End If
                     ' Worked example: Mnt 75 shows 01:15. An overrun of 10 gives Mnt 1450, and
                     ' TimeSerial(24, 10) rolls into the next day, so "HH:mm" shows 00:10 in red
                     ' text.
-                    DataGridView1.Rows(4).Cells(CrsLt * 2 + 1).Value = Format(TimeSerial(Mnt \ 60, Mnt Mod 60, 0), "HH:mm")
+                    DataGridView1.Rows(4).Cells(RoomCd * 2 + 1).Value = Format(TimeSerial(Mnt \ 60, Mnt Mod 60, 0), "HH:mm")
 
                 Case 4 'あがり待ち
-                    DataGridView1.Rows(0).Cells(CInt(CrsLt * 2)).Style = CcellstyleRed
-                    DataGridView1.Rows(4).Cells(CInt(CrsLt * 2 + 1)).Value = "お上がり待ち"
+                    DataGridView1.Rows(0).Cells(RoomCd * 2).Style = CcellstyleRed
+                    DataGridView1.Rows(4).Cells(RoomCd * 2 + 1).Value = "お上がり待ち"
                 Case 5 'お上がり中
-                    DataGridView1.Rows(0).Cells(CInt(CrsLt * 2)).Style = CcellstyleGray
-                    DataGridView1.Rows(4).Cells(CInt(CrsLt * 2 + 1)).Style = CcellstyleWhiteCharRed
-                    DataGridView1.Rows(4).Cells(CInt(CrsLt * 2 + 1)).Value = "お上がり中"
+                    DataGridView1.Rows(0).Cells(RoomCd * 2).Style = CcellstyleGray
+                    DataGridView1.Rows(4).Cells(RoomCd * 2 + 1).Style = CcellstyleWhiteCharRed
+                    DataGridView1.Rows(4).Cells(RoomCd * 2 + 1).Value = "お上がり中"
                 Case 6 'セット中
-                    DataGridView1.Rows(0).Cells(CInt(CrsLt * 2)).Style = CcellstyleRed
-                    DataGridView1.Rows(4).Cells(CInt(CrsLt * 2 + 1)).Value = "部屋セット"
+                    DataGridView1.Rows(0).Cells(RoomCd * 2).Style = CcellstyleRed
+                    DataGridView1.Rows(4).Cells(RoomCd * 2 + 1).Value = "部屋セット"
                 Case 7 'ロスタイム中
-                    DataGridView1.Rows(0).Cells(CInt(CrsLt * 2)).Style = CcellstyleGray
-                    DataGridView1.Rows(4).Cells(CInt(CrsLt * 2 + 1)).Value = "待機"
+                    DataGridView1.Rows(0).Cells(RoomCd * 2).Style = CcellstyleGray
+                    DataGridView1.Rows(4).Cells(RoomCd * 2 + 1).Value = "待機"
                 Case 9
-                    DataGridView1.Rows(0).Cells(CInt(CrsLt * 2)).Style = CcellstyleGray
-                    DataGridView1.Rows(4).Cells(CInt(CrsLt * 2 + 1)).Style = CcellstyleWhiteCharRed
-                    DataGridView1.Rows(4).Cells(CInt(CrsLt * 2 + 1)).Value = "終了中"
+                    DataGridView1.Rows(0).Cells(RoomCd * 2).Style = CcellstyleGray
+                    DataGridView1.Rows(4).Cells(RoomCd * 2 + 1).Style = CcellstyleWhiteCharRed
+                    DataGridView1.Rows(4).Cells(RoomCd * 2 + 1).Value = "終了中"
             End Select
             ' When two bookings share a room, the last row read overwrites both the grid cells and
             ' these entries.
-            RsrvRoom(CInt(CrsLt)) = SQL1rdr.GetValue(SQL1rdr.GetOrdinal("uri_ld_cd"))
-            RoomStaff(CInt(CrsLt)) = SQL1rdr.GetValue(SQL1rdr.GetOrdinal("uri_stf_cd"))
+            RsrvRoom(RoomCd) = SQL1rdr.GetValue(SQL1rdr.GetOrdinal("uri_ld_cd"))
+            RoomStaff(RoomCd) = SQL1rdr.GetValue(SQL1rdr.GetOrdinal("uri_stf_cd"))
         Loop
         SQL1rdr.Close()
         SQL1cmd.Dispose()

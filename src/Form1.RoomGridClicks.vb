@@ -74,7 +74,6 @@ Partial Public Class Form1
                 ' Whether the move was confirmed or not, clear the source selection.
                 RoomPosition = -1
                 sender.CurrentCell = Nothing
-                RoomPosition = -1
             End If
         Next
 
