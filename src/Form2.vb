@@ -6,9 +6,7 @@ Imports System.Drawing.Printing
 Public Class Form2
     ' シフト勤怠入力
 
-    Dim StuffCode As String         ' スタッフコード
-    Dim ReturnColumn As Integer     ' 直前の列
-    Dim ReturnRow As Integer        ' 直前の行
+    Dim StaffCode As String         ' スタッフコード
 
     ''' <summary>
     ''' Negative for a past month, 0 for the current month, positive for a future month.
@@ -47,13 +45,13 @@ Public Class Form2
 
     Public Sub GroupBox1Load()
 
-        ' With nothing selected, StuffCode is Nothing and "" is sent. No row matches, so the
+        ' With nothing selected, StaffCode is Nothing and "" is sent. No row matches, so the
         ' fields keep what they showed before.
-        StuffCode = ListBox2.SelectedItem
+        StaffCode = ListBox2.SelectedItem
 
         strXQuery = "select * from Prinorex.TBL_Staff where stf_cd = @stf_cd and stf_del_flg = '0'"
         SQL2cmd = New SqlClient.SqlCommand(strXQuery)
-        SQL2cmd.Parameters.AddWithValue("@stf_cd", If(StuffCode, ""))
+        SQL2cmd.Parameters.AddWithValue("@stf_cd", If(StaffCode, ""))
         SQL2cmd.Connection = SQL2cnn
         SQL2rdr = SQL2cmd.ExecuteReader
         Do While (SQL2rdr.Read = True)
@@ -142,7 +140,6 @@ Public Class Form2
 
         Dim WorkDay As String
         Dim WorkDate As Date
-        Dim EndDate As Date
 
         ' Counts month boundaries, so any day of the next month gives 1 and any day of the
         ' previous month gives -1, whatever the day. A negative value blocks shift editing; a
@@ -157,7 +154,7 @@ Public Class Form2
         ' DateSerial with day 0 yields the last day of the month before, so the difference runs
         ' from the 1st to the last day. Adding 2 gives one header row plus one row per day; a
         ' 30-day month gives 29 + 2 = 31 rows.
-        Dim DaysinStuff As Long = DateDiff(DateInterval.Day, _
+        Dim DayCount As Long = DateDiff(DateInterval.Day, _
                         DateSerial(DatePart(DateInterval.Year, MonthCalendar1.SelectionStart), _
                                     DatePart(DateInterval.Month, MonthCalendar1.SelectionStart), 1), _
                         DateSerial(DatePart(DateInterval.Year, _
@@ -165,13 +162,13 @@ Public Class Form2
                                     DatePart(DateInterval.Month, MonthCalendar1.SelectionStart) + 1, 0), _
                             FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) + 2
 
-        DataGridView1.RowCount = DaysinStuff
+        DataGridView1.RowCount = DayCount
         DataGridView1.Rows(0).Frozen = True
         DataGridView1.Rows(0).DefaultCellStyle = CcellstyleBlue ' セルの色付け
         DataGridView1.Rows(0).Resizable = DataGridViewTriState.False
 
         '１列目に日付を表示する
-        For y As Integer = 1 To DaysinStuff - 1
+        For y As Integer = 1 To DayCount - 1
             DataGridView1.Rows(y).Resizable = DataGridViewTriState.False
             DataGridView1.Rows(y).Cells(0).Value = y _
                     & "日（" & Mid(WeekdayName(Weekday(DateSerial(DatePart(DateInterval.Year, _
@@ -227,25 +224,22 @@ Public Class Form2
         SQL2rdr.Close()
         SQL2cmd.Dispose()
 
-        StuffCode = ListBox2.SelectedItem   ' SELECT WHERE条件
+        StaffCode = ListBox2.SelectedItem   ' SELECT WHERE条件
 
-        For x As Integer = 1 To DaysinStuff - 1
+        For x As Integer = 1 To DayCount - 1
 
             WorkDay = Format(DatePart("yyyy", MonthCalendar1.SelectionStart, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1), "0000") & "/"
             WorkDay = WorkDay & Format(DatePart("m", MonthCalendar1.SelectionStart, FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1), "00") & "/"
             WorkDay = WorkDay & Format(x, "00")
 
             WorkDate = FormatDateTime(WorkDay, DateFormat.ShortDate)
-            EndDate = FormatDateTime(DateSerial(DatePart(DateInterval.Year, _
-                                MonthCalendar1.SelectionStart), _
-                                DatePart(DateInterval.Month, MonthCalendar1.SelectionStart), x + 1), DateFormat.ShortDate)
 
             ' Rows match only when the short date string equals the stored sft_work_d, which the
             ' click handler writes as yyyy/MM/dd.
             strXQuery = "select * from Prinorex.TRN_ShiftHours where sft_work_d = @work_d and sft_stf_cd = @stf_cd and sft_del_flg = '0'"
             SQL2cmd = New SqlClient.SqlCommand(strXQuery)
             SQL2cmd.Parameters.AddWithValue("@work_d", FormatDateTime(WorkDate, DateFormat.ShortDate))
-            SQL2cmd.Parameters.AddWithValue("@stf_cd", If(StuffCode, ""))
+            SQL2cmd.Parameters.AddWithValue("@stf_cd", If(StaffCode, ""))
             SQL2cmd.Connection = SQL2cnn
             SQL2rdr = SQL2cmd.ExecuteReader
             Do While (SQL2rdr.Read = True)
@@ -367,15 +361,13 @@ ERR:    If Not Err.Number = 0 Then
     ''' </summary>
     Private Sub DataGridView1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseClick
         Dim WorkDay As String
-        ' StuffCode is Nothing until a staff member is loaded, and in VB Nothing = "" is True, so
+        ' StaffCode is Nothing until a staff member is loaded, and in VB Nothing = "" is True, so
         ' that case beeps too. Past months (negative difference) are read-only.
-        If Not StuffCode = "" And MonthNowPastFuture >= 0 Then
+        If Not StaffCode = "" And MonthNowPastFuture >= 0 Then
             For x As Integer = 0 To sender.SelectedCells.Count - 1
                 ' Row 0 holds the time headers and column 0 the day labels. Past them, the row
                 ' index is the day of the month.
                 If sender.SelectedCells(x).ColumnIndex >= 1 And sender.SelectedCells(x).RowIndex >= 1 Then
-                    ReturnColumn = DataGridView1.FirstDisplayedScrollingColumnIndex 'First display location column.
-                    ReturnRow = DataGridView1.FirstDisplayedScrollingRowIndex       'First display location row.
                     ' In the current month, days before today are refused with a beep. Today
                     ' itself is still allowed.
                     If MonthNowPastFuture = 0 Then ' 現在月シフト勤務
@@ -396,7 +388,7 @@ ERR:    If Not Err.Number = 0 Then
                     strXQuery = "select count(*) from Prinorex.TRN_ShiftHours where sft_work_d = @work_d and sft_stf_cd = @stf_cd "
                     SQL2cmd = New SqlClient.SqlCommand(strXQuery)
                     SQL2cmd.Parameters.AddWithValue("@work_d", WorkDay)
-                    SQL2cmd.Parameters.AddWithValue("@stf_cd", StuffCode)
+                    SQL2cmd.Parameters.AddWithValue("@stf_cd", StaffCode)
                     SQL2cmd.Connection = SQL2cnn
                     If SQL2cmd.ExecuteScalar = 0 Then
                         strXQuery = "insert into Prinorex.TRN_ShiftHours (sft_work_d,sft_start,sft_end,sft_stf_cd,sft_late_flg,sft_earlier_flg,sft_absence_flg,sft_del_flg,sft_emp_cd) "
@@ -418,7 +410,7 @@ ERR:    If Not Err.Number = 0 Then
                         ' 10:00, read from MaskedTextBox7 and MaskedTextBox8 at click time.
                         SQL3cmd.Parameters.AddWithValue("@start", WorkDay & " " & MaskedTextBox7.Text)
                         SQL3cmd.Parameters.AddWithValue("@end", WorkDay & " " & MaskedTextBox8.Text)
-                        SQL3cmd.Parameters.AddWithValue("@stf_cd", StuffCode)
+                        SQL3cmd.Parameters.AddWithValue("@stf_cd", StaffCode)
                         SQL3cmd.Connection = SQL3cnn
                         SQL3cmd.ExecuteNonQuery()
                         SQL3cmd.Dispose()
@@ -429,7 +421,7 @@ ERR:    If Not Err.Number = 0 Then
                         ' cannot share the reader's connection.
                         SQL1cmd = New SqlClient.SqlCommand(strXQuery)
                         SQL1cmd.Parameters.AddWithValue("@work_d", WorkDay)
-                        SQL1cmd.Parameters.AddWithValue("@stf_cd", StuffCode)
+                        SQL1cmd.Parameters.AddWithValue("@stf_cd", StaffCode)
                         SQL1cmd.Connection = SQL1cnn
                         SQL1rdr = SQL1cmd.ExecuteReader
                         ' Only the first row's flag decides, and the update then applies to every
@@ -456,7 +448,7 @@ ERR:    If Not Err.Number = 0 Then
                             SQL3cmd.Parameters.AddWithValue("@work_d", WorkDay)
                             SQL3cmd.Parameters.AddWithValue("@start", WorkDay & " " & MaskedTextBox7.Text)
                             SQL3cmd.Parameters.AddWithValue("@end", WorkDay & " " & MaskedTextBox8.Text)
-                            SQL3cmd.Parameters.AddWithValue("@stf_cd", StuffCode)
+                            SQL3cmd.Parameters.AddWithValue("@stf_cd", StaffCode)
                             SQL3cmd.Connection = SQL3cnn
                             SQL3cmd.ExecuteNonQuery()
                             SQL3cmd.Dispose()
@@ -487,14 +479,14 @@ ERR:    If Not Err.Number = 0 Then
     ''' </summary>
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
-        Dim Staff As Integer = 0
+        Dim StaffCount As Integer = 0
 
         strXQuery = "select count(*) from Prinorex.TBL_Staff "
         SQL2cmd = New SqlClient.SqlCommand(strXQuery)
         SQL2cmd.Connection = SQL2cnn
-        ' An empty table leaves Staff at 0, giving BPS00010.
+        ' An empty table leaves StaffCount at 0, giving BPS00010.
         If Not SQL2cmd.ExecuteScalar = 0 Then
-            Staff = SQL2cmd.ExecuteScalar                 ' 数値
+            StaffCount = SQL2cmd.ExecuteScalar                 ' 数値
         End If
         SQL2cmd.Dispose()
 
@@ -510,7 +502,7 @@ ERR:    If Not Err.Number = 0 Then
         If Not MaskedTextBox6.Text = "    /  /" Then strXQuery = strXQuery & "stf_registration, " ' 登録日
         strXQuery = strXQuery & "stf_prefecture,stf_license,stf_del_flg,stf_emp_cd) "
         strXQuery = strXQuery & "values ('"
-        strXQuery = strXQuery & "BPS" & Format((Staff + 1) * 10, "00000") & "',"
+        strXQuery = strXQuery & "BPS" & Format((StaffCount + 1) * 10, "00000") & "',"
         strXQuery = strXQuery & "@stf_name,"
         strXQuery = strXQuery & "@stf_nickname,"
         strXQuery = strXQuery & "@stf_furigana,"
@@ -544,14 +536,14 @@ ERR:    If Not Err.Number = 0 Then
         SQL3cmd.ExecuteNonQuery()
         SQL3cmd.Dispose()
 
-        ' Reloading clears both selections, but StuffCode keeps the last loaded code until
+        ' Reloading clears both selections, but StaffCode keeps the last loaded code until
         ' GroupBox1Load runs again.
         ListBox2Load()
 
     End Sub
 
     ''' <summary>
-    ''' Updates the row for StuffCode. An empty masked field keeps its stored value instead of
+    ''' Updates the row for StaffCode. An empty masked field keeps its stored value instead of
     ''' clearing it. Checking CheckBox1 sets stf_del_flg 1, which drops the staff member from the
     ''' list after the reload.
     ''' </summary>
@@ -591,7 +583,7 @@ ERR:    If Not Err.Number = 0 Then
         SQL3cmd.Parameters.AddWithValue("@stf_registration", MaskedTextBox6.Text)
         SQL3cmd.Parameters.AddWithValue("@stf_prefecture", TextBox6.Text)
         SQL3cmd.Parameters.AddWithValue("@stf_license", TextBox7.Text)
-        SQL3cmd.Parameters.AddWithValue("@stf_cd", If(StuffCode, ""))
+        SQL3cmd.Parameters.AddWithValue("@stf_cd", If(StaffCode, ""))
         SQL3cmd.Connection = SQL3cnn
         SQL3cmd.ExecuteNonQuery()
         SQL3cmd.Dispose()
@@ -601,7 +593,7 @@ ERR:    If Not Err.Number = 0 Then
     End Sub
 
     ''' <summary>
-    ''' Clears the entry fields only. CheckBox1 and StuffCode are untouched, so a later Button2
+    ''' Clears the entry fields only. CheckBox1 and StaffCode are untouched, so a later Button2
     ''' click still targets the last loaded staff member.
     ''' </summary>
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
@@ -631,7 +623,7 @@ ERR:    If Not Err.Number = 0 Then
 
         strXQuery = "select * from Prinorex.TRN_ShiftHours where sft_stf_cd = @stf_cd and sft_work_d = @work_d and sft_del_flg = '0'"
         SQL2cmd = New SqlClient.SqlCommand(strXQuery)
-        SQL2cmd.Parameters.AddWithValue("@stf_cd", If(StuffCode, ""))
+        SQL2cmd.Parameters.AddWithValue("@stf_cd", If(StaffCode, ""))
         ' The day key is today's short date, so it finds rows written as yyyy/MM/dd only when the
         ' culture's short date format is the same.
         SQL2cmd.Parameters.AddWithValue("@work_d", FormatDateTime(Now, DateFormat.ShortDate))
@@ -665,7 +657,7 @@ ERR:    If Not Err.Number = 0 Then
             ' SQL2rdr is still open here, which is why the update goes through SQL3cnn.
             SQL3cmd = New SqlClient.SqlCommand(strXQuery)
             SQL3cmd.Parameters.AddWithValue("@shukin", Now.ToString("yyyy/MM/dd HH:mm:ss"))
-            SQL3cmd.Parameters.AddWithValue("@stf_cd", If(StuffCode, ""))
+            SQL3cmd.Parameters.AddWithValue("@stf_cd", If(StaffCode, ""))
             SQL3cmd.Parameters.AddWithValue("@work_d", FormatDateTime(Now, DateFormat.ShortDate))
             SQL3cmd.Connection = SQL3cnn
             SQL3cmd.ExecuteNonQuery()
@@ -692,7 +684,7 @@ ERR:    If Not Err.Number = 0 Then
 
         strXQuery = "select * from Prinorex.TRN_ShiftHours where sft_stf_cd = @stf_cd and sft_work_d = @work_d and sft_del_flg = '0'"
         SQL2cmd = New SqlClient.SqlCommand(strXQuery)
-        SQL2cmd.Parameters.AddWithValue("@stf_cd", If(StuffCode, ""))
+        SQL2cmd.Parameters.AddWithValue("@stf_cd", If(StaffCode, ""))
         SQL2cmd.Parameters.AddWithValue("@work_d", FormatDateTime(Now, DateFormat.ShortDate))
         SQL2cmd.Connection = SQL2cnn
         SQL2rdr = SQL2cmd.ExecuteReader
@@ -721,7 +713,7 @@ ERR:    If Not Err.Number = 0 Then
                 End If
                 SQL3cmd = New SqlClient.SqlCommand(strXQuery)
                 SQL3cmd.Parameters.AddWithValue("@taikin", Now.ToString("yyyy/MM/dd HH:mm:ss"))
-                SQL3cmd.Parameters.AddWithValue("@stf_cd", If(StuffCode, ""))
+                SQL3cmd.Parameters.AddWithValue("@stf_cd", If(StaffCode, ""))
                 SQL3cmd.Parameters.AddWithValue("@work_d", FormatDateTime(Now, DateFormat.ShortDate))
                 SQL3cmd.Connection = SQL3cnn
                 SQL3cmd.ExecuteNonQuery()
@@ -753,7 +745,7 @@ ERR:    If Not Err.Number = 0 Then
 
         strXQuery = "select * from Prinorex.TRN_ShiftHours where sft_stf_cd = @stf_cd and sft_work_d = @work_d and sft_del_flg = '0'"
         SQL2cmd = New SqlClient.SqlCommand(strXQuery)
-        SQL2cmd.Parameters.AddWithValue("@stf_cd", If(StuffCode, ""))
+        SQL2cmd.Parameters.AddWithValue("@stf_cd", If(StaffCode, ""))
         SQL2cmd.Parameters.AddWithValue("@work_d", FormatDateTime(Now, DateFormat.ShortDate))
         SQL2cmd.Connection = SQL2cnn
         SQL2rdr = SQL2cmd.ExecuteReader
@@ -766,7 +758,7 @@ ERR:    If Not Err.Number = 0 Then
                 strXQuery = strXQuery & "sft_emp_cd = " & ManagerCd & _
                              " where sft_stf_cd = @stf_cd and sft_work_d = @work_d and sft_del_flg = '0'"
                 SQL3cmd = New SqlClient.SqlCommand(strXQuery)
-                SQL3cmd.Parameters.AddWithValue("@stf_cd", If(StuffCode, ""))
+                SQL3cmd.Parameters.AddWithValue("@stf_cd", If(StaffCode, ""))
                 SQL3cmd.Parameters.AddWithValue("@work_d", FormatDateTime(Now, DateFormat.ShortDate))
                 SQL3cmd.Connection = SQL3cnn
                 SQL3cmd.ExecuteNonQuery()
@@ -867,7 +859,6 @@ ERR:    If Not Err.Number = 0 Then
         Dim left As Integer = e.MarginBounds.X
         Dim top As Integer = e.MarginBounds.Y
         Dim width As Integer = e.MarginBounds.Width
-        Dim height As Integer = e.MarginBounds.Height
 
         '縞模様色付け描画
         For i As Integer = 0 To 34
@@ -910,7 +901,7 @@ ERR:    If Not Err.Number = 0 Then
             End If
         Next
 
-        Dim DaysinStuff As Long = DateDiff(DateInterval.Day, _
+        Dim DayCount As Long = DateDiff(DateInterval.Day, _
                         DateSerial(DatePart(DateInterval.Year, MonthCalendar1.SelectionStart), _
                                     DatePart(DateInterval.Month, MonthCalendar1.SelectionStart), 1), _
                         DateSerial(DatePart(DateInterval.Year, _
@@ -919,7 +910,7 @@ ERR:    If Not Err.Number = 0 Then
                             FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) + 2
 
         '１列目に日付を表示する
-        For y As Integer = 1 To DaysinStuff - 1
+        For y As Integer = 1 To DayCount - 1
             ' Day y goes on row y + 4, so day 1 sits at y 90, the row below the first stripe.
             e.Graphics.DrawString(Convert.ToString(y).PadLeft(2) & "日（" & Mid(WeekdayName(Weekday(DateSerial(DatePart(DateInterval.Year, _
                                 MonthCalendar1.SelectionStart), DatePart(DateInterval.Month, _
@@ -954,7 +945,6 @@ ERR:    If Not Err.Number = 0 Then
         Dim left As Integer = e.MarginBounds.X
         Dim top As Integer = e.MarginBounds.Y
         Dim width As Integer = e.MarginBounds.Width
-        Dim height As Integer = e.MarginBounds.Height
 
         '縞模様色付け描画
         For i As Integer = 0 To 34
@@ -993,7 +983,7 @@ ERR:    If Not Err.Number = 0 Then
             End If
         Next
 
-        Dim DaysinStuff As Long = DateDiff(DateInterval.Day, _
+        Dim DayCount As Long = DateDiff(DateInterval.Day, _
                         DateSerial(DatePart(DateInterval.Year, MonthCalendar1.SelectionStart), _
                                     DatePart(DateInterval.Month, MonthCalendar1.SelectionStart), 1), _
                         DateSerial(DatePart(DateInterval.Year, _
@@ -1002,7 +992,7 @@ ERR:    If Not Err.Number = 0 Then
                             FirstDayOfWeek.Sunday, FirstWeekOfYear.Jan1) + 2
 
         '１列目に日付を表示する
-        For y As Integer = 1 To DaysinStuff - 1
+        For y As Integer = 1 To DayCount - 1
             e.Graphics.DrawString(Convert.ToString(y).PadLeft(2) & "日（" & Mid(WeekdayName(Weekday(DateSerial(DatePart(DateInterval.Year, _
                                 MonthCalendar1.SelectionStart), DatePart(DateInterval.Month, _
                                 MonthCalendar1.SelectionStart), y), FirstDayOfWeek.Sunday)), 1, 1) & "）", fontText, Brushes.Black, left + (0), top + ((y + 4) * 18))

@@ -7,7 +7,7 @@ Public Class Form3
     Dim PageCounter As Integer      '印刷ページ数
     Dim PageCurrent As Integer      '印刷中のページ
     'リストボックス読み込み
-    Public Sub ListBox3Load()
+    Public Sub ListBox1Load()
         'SQL文
         strXQuery = "select mb_cd,mb_name from Prinorex.TBL_Visitor where mb_del_flg = '0' order by id desc "
         'コマンドオブジェクト作成
@@ -194,7 +194,7 @@ Public Class Form3
     '来店履歴 初期化
     Public Sub GroupBox2Load()
 
-        Dim intColumnNo As Integer  '行数
+        Dim intRowNo As Integer  '行数
         ' The grid always keeps at least one row. With no visits that row is a blank placeholder.
         DataGridView1.RowCount = 1  '一行に設定
         ' -1 means no visit row is highlighted, so Button6 does nothing until a row is clicked.
@@ -215,8 +215,6 @@ Public Class Form3
 
         SQL1cmd.Connection = SQL1cnn
 
-        intColumnNo = 1
-
         If SQL1cmd.ExecuteScalar() = 0 Then
             'データグリッドビュー(来店一覧)を一行に
 
@@ -233,9 +231,9 @@ Public Class Form3
             SQL1cmd.Dispose()
         Else
             ' The count sizes the grid first. The rows are then filled by position starting at 0.
-            intColumnNo = SQL1cmd.ExecuteScalar()
+            intRowNo = SQL1cmd.ExecuteScalar()
             'データグリッドビュー(来店一覧)の行数を件数に
-            DataGridView1.RowCount = intColumnNo
+            DataGridView1.RowCount = intRowNo
             SQL1cmd.Dispose()
 
             'SQL文
@@ -249,13 +247,13 @@ Public Class Form3
             '接続
             SQL2rdr = SQL2cmd.ExecuteReader()
 
-            intColumnNo = 0
+            intRowNo = 0
 
             While SQL2rdr.Read()
 
-                DataGridView1.Rows.Item(intColumnNo).Resizable = DataGridViewTriState.[False]
+                DataGridView1.Rows.Item(intRowNo).Resizable = DataGridViewTriState.[False]
 
-                DataGridView1.Rows.Item(intColumnNo).Cells(0).Value = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("mbh_d"))
+                DataGridView1.Rows.Item(intRowNo).Cells(0).Value = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("mbh_d"))
 
                 strXQuery = "select stf_name from Prinorex.TBL_Staff where stf_cd = @stf_cd"
 
@@ -271,17 +269,17 @@ Public Class Form3
                 ' When no staff row matches, cell 1 stays empty. MouseClick and Button6 then treat
                 ' the visit as empty and skip it.
                 If SQL3rdr.Read() Then
-                    DataGridView1.Rows.Item(intColumnNo).Cells(1).Value = SQL3rdr.GetValue(SQL3rdr.GetOrdinal("stf_name"))
+                    DataGridView1.Rows.Item(intRowNo).Cells(1).Value = SQL3rdr.GetValue(SQL3rdr.GetOrdinal("stf_name"))
                 End If
 
                 SQL3rdr.Close()
                 SQL3cmd.Dispose()
 
-                DataGridView1.Rows.Item(intColumnNo).Cells(2).Value = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("mbh_comment"))
+                DataGridView1.Rows.Item(intRowNo).Cells(2).Value = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("mbh_comment"))
 
-                DataGridView1.Rows.Item(intColumnNo).DefaultCellStyle = CcellstyleWhite
+                DataGridView1.Rows.Item(intRowNo).DefaultCellStyle = CcellstyleWhite
 
-                intColumnNo += 1
+                intRowNo += 1
 
             End While
             'リーセット
@@ -298,8 +296,6 @@ Public Class Form3
     'データグリッドビュー クリック
     Private Sub DataGridView1_MouseClick(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles DataGridView1.MouseClick
 
-        Dim intCount As Integer = 0
-
         TextBox9.Text = ""          'コメント初期化
 
         '前回選択のあったセルを初期色に
@@ -309,7 +305,7 @@ Public Class Form3
         End If
 
         '選択されたセルの行を確認
-        For i As Integer = intCount To sender.SelectedCells.Count - 1
+        For i As Integer = 0 To sender.SelectedCells.Count - 1
             '選択に色を付ける
             DataGridView1.Rows.Item(sender.SelectedCells(i).RowIndex).DefaultCellStyle = CcellstyleSystem
             ' When several cells are selected, HistoryIndex ends at the row of the last one.
@@ -465,7 +461,7 @@ Public Class Form3
 
 
         'リストボックス初期化
-        ListBox3Load()
+        ListBox1Load()
 
         '顧客基本情報初期化
         GroupBox1Load()
@@ -473,8 +469,7 @@ Public Class Form3
         Exit Sub
 perror:
         If Err.Number Then
-            Dim errMsg As String = Err.Description
-            MsgBox(errMsg, MsgBoxStyle.OkOnly, "BeautyParlor")
+            MsgBox(Err.Description, MsgBoxStyle.OkOnly, "BeautyParlor")
             Err.Clear()
         End If
         Resume Next
@@ -876,19 +871,18 @@ perror:
     '顧客基本情報表示時追加1
     Private Sub Button4_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button4.Click
 
-        Dim p_str_phone_w As String            'WEB用のユニークのシリアル番号取得
-        Dim intPhone_w As Integer = 0          '登録件数
+        Dim intMaxCodeNo As Integer = 0        '最大の顧客コード番号
 
-        '顧客基本情報から件数を取得
+        '顧客基本情報から最大の顧客コード番号を取得
         'SQL文
         strXQuery = "select max(substring(mb_cd, 3, 6)) from Prinorex.TBL_Visitor "
         'コマンドオブジェクトの生成
         SQL2cmd = New SqlClient.SqlCommand(strXQuery)
         '接続先の指定
         SQL2cmd.Connection = SQL2cnn
-        '件数取得
+        '最大の顧客コード番号取得
         If Not IsDBNull(SQL2cmd.ExecuteScalar()) Then
-            intPhone_w = SQL2cmd.ExecuteScalar() '件数入力
+            intMaxCodeNo = SQL2cmd.ExecuteScalar()
         End If
         'リーセット
         SQL2cmd.Dispose()
@@ -924,7 +918,7 @@ perror:
 
         ' The new customer code is "BP" plus the highest code's number plus one, padded to six
         ' digits, so a removed row frees no code for reuse. After BP000041 the new code is BP000042.
-        strXQuery = strXQuery & "'BP" & Format((intPhone_w + 1), "000000") & "',"
+        strXQuery = strXQuery & "'BP" & Format((intMaxCodeNo + 1), "000000") & "',"
 
         strXQuery = strXQuery & "@mb_name,"
 
@@ -939,7 +933,7 @@ perror:
         End If
 
         ' With no area chosen, -1 is stored. GroupBox1Load sets that back as no selection.
-        strXQuery = strXQuery & CStr(ComboBox1.SelectedIndex) & ","
+        strXQuery = strXQuery & ComboBox1.SelectedIndex & ","
 
         strXQuery = strXQuery & "@mb_address1,"
 
@@ -965,11 +959,11 @@ perror:
 
         strXQuery = strXQuery & "@mb_mail,"
 
-        strXQuery = strXQuery & CStr(ComboBox2.SelectedIndex) & ","
+        strXQuery = strXQuery & ComboBox2.SelectedIndex & ","
 
-        strXQuery = strXQuery & CStr(ComboBox3.SelectedIndex) & ","
+        strXQuery = strXQuery & ComboBox3.SelectedIndex & ","
 
-        strXQuery = strXQuery & CStr(ComboBox4.SelectedIndex) & ","
+        strXQuery = strXQuery & ComboBox4.SelectedIndex & ","
 
         strXQuery = strXQuery & "@mb_notice,"
 
@@ -1003,7 +997,7 @@ perror:
         SQL3cmd.Dispose()
 
         'リストボックス初期化
-        ListBox3Load()
+        ListBox1Load()
 
 
     End Sub
@@ -1025,7 +1019,7 @@ perror:
             strXQuery = strXQuery & "mb_sex = 0,"
         End If
 
-        strXQuery = strXQuery & "mb_area = " & CStr(ComboBox1.SelectedIndex) & ","
+        strXQuery = strXQuery & "mb_area = " & ComboBox1.SelectedIndex & ","
 
         strXQuery = strXQuery & "mb_address1 = @mb_address1,"
 
@@ -1053,11 +1047,11 @@ perror:
 
         strXQuery = strXQuery & "mb_mail = @mb_mail,"
 
-        strXQuery = strXQuery & "mb_hair = " & CStr(ComboBox2.SelectedIndex) & ","
+        strXQuery = strXQuery & "mb_hair = " & ComboBox2.SelectedIndex & ","
 
-        strXQuery = strXQuery & "mb_skin = " & CStr(ComboBox3.SelectedIndex) & ","
+        strXQuery = strXQuery & "mb_skin = " & ComboBox3.SelectedIndex & ","
 
-        strXQuery = strXQuery & "mb_allergy = " & CStr(ComboBox4.SelectedIndex) & ","
+        strXQuery = strXQuery & "mb_allergy = " & ComboBox4.SelectedIndex & ","
 
         strXQuery = strXQuery & "mb_notice = @mb_notice,"
 
@@ -1073,7 +1067,7 @@ perror:
         End If
 
         ' Updates the rows whose mb_cd equals VisitorCode. The deleted flag follows CheckBox1.
-        strXQuery = strXQuery & "mb_emp_cd = " & CStr(ManagerCd) & " where mb_cd = @mb_cd "
+        strXQuery = strXQuery & "mb_emp_cd = " & ManagerCd & " where mb_cd = @mb_cd "
 
         'コマンドオブジェクト生成
         SQL3cmd = New SqlClient.SqlCommand(strXQuery)
@@ -1100,7 +1094,7 @@ perror:
         SQL3cmd.Dispose()
 
         'リストボックス初期化
-        ListBox3Load()
+        ListBox1Load()
     End Sub
 
     '印刷(未実装)
@@ -1168,13 +1162,9 @@ perror:
 
         Dim intLeft As Integer
         Dim intTop As Integer
-        Dim intHeight As Integer
-        Dim intWidth As Integer
 
         intLeft = e.MarginBounds.X
         intTop = e.MarginBounds.Y
-        intWidth = e.MarginBounds.Width
-        intHeight = e.MarginBounds.Height
 
         e.Graphics.DrawRectangle(pen, e.MarginBounds)
         For y As Integer = 0 To 5
@@ -1224,13 +1214,11 @@ perror:
 
         Dim intLeft As Integer
         Dim intTop As Integer
-        Dim intHeight As Integer
         Dim intWidth As Integer
 
         intLeft = e.MarginBounds.X
         intTop = e.MarginBounds.Y
         intWidth = e.MarginBounds.Width
-        intHeight = e.MarginBounds.Height
 
         ' Even rows 0 to 54 get a band 18 high starting 72 below the top. That makes 28 bands, the
         ' last ending at 72 + 55 × 18 = 1062.

@@ -21,7 +21,7 @@ Public Class VisitorTests
     Private Shared Sub ShowVisitors()
         Ui.Run(Sub()
                    If Ui.Forms.Form3.Visible Then
-                       Ui.Forms.Form3.ListBox3Load()
+                       Ui.Forms.Form3.ListBox1Load()
                    Else
                        Ui.Forms.Form1.オプションOToolStripMenuItem.PerformClick()
                    End If
