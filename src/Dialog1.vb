@@ -2,8 +2,6 @@ Imports System.Data.SqlClient
 
 Public Class Dialog1
 
-    Private ExtensionTime As Integer
-
     Private Shared Function SqlText(ByVal value As Object) As String
         Return Convert.ToString(value).Replace("'", "''")
     End Function
@@ -29,10 +27,8 @@ Public Class Dialog1
         RsrvTime(0) = FormatDateTime(MaskedTextBox1.Text, DateFormat.ShortTime)
 
         Dim ld_cd As Long
-        Dim data_num As Integer
 
         Dim course_cd As String = "-1"
-        Dim course_time As Integer = 0
         If ComboBox2.SelectedIndex <> -1 Then
             strXQuery = "select rt_time,rt_cd from Prinorex.MST_Course where rt_cd = '" & ComboBox6.SelectedItem & "'"
             SQL2cmd = New SqlCommand(strXQuery)
@@ -40,7 +36,6 @@ Public Class Dialog1
             SQL2rdr = SQL2cmd.ExecuteReader
             If SQL2rdr.Read() = True Then
                 course_cd = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_cd"))
-                course_time = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_time"))
             End If
             SQL2rdr.Close()
             SQL2cmd.Dispose()
@@ -54,7 +49,6 @@ Public Class Dialog1
             SQL2rdr = SQL2cmd.ExecuteReader
             If SQL2rdr.Read() = True Then
                 option_cd = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_cd"))
-                course_time += SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_time"))
             End If
             SQL2rdr.Close()
             SQL2cmd.Dispose()
@@ -65,7 +59,7 @@ Public Class Dialog1
             RsrvBeginDatetime = DateTime.ParseExact(FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & RsrvTimeExec & ":00", "yyyy/MM/dd HH:mm:ss", Nothing)
             RsrvEndDatetime = DateAdd(DateInterval.Minute, 9, RsrvBeginDatetime)
 
-            strXQuery = "select * from Prinorex.TRN_SalesDetails where uri_del_flg = '0' and uri_stf_cd = '" & RsrvStaff(0) & "' and uri_ld_cd = '" & CStr(PositionRsrv) & "' and " & _
+            strXQuery = "select * from Prinorex.TRN_SalesDetails where uri_del_flg = '0' and uri_stf_cd = '" & RsrvStaff(0) & "' and uri_ld_cd = '" & PositionRsrv & "' and " & _
                         "((uri_start <= '" & RsrvBeginDatetime.ToString("yyyy/MM/dd HH:mm:ss") & "' and '" & RsrvBeginDatetime.ToString("yyyy/MM/dd HH:mm:ss") & "' <= uri_end) or " & _
                         "(uri_start <= '" & RsrvEndDatetime.ToString("yyyy/MM/dd HH:mm:ss") & "' and '" & RsrvEndDatetime.ToString("yyyy/MM/dd HH:mm:ss") & "' <= uri_end)) "
             SQL2cmd = New SqlCommand(strXQuery)
@@ -108,7 +102,7 @@ Public Class Dialog1
                 strXQuery &= "uri_mb_nm = @mb_nm , "
                 strXQuery &= "uri_mb_tel = '" & MaskedTextBox3.Text & "' , "
                 strXQuery &= "uri_mb_cel = '" & MaskedTextBox3.Text & "' "
-                strXQuery &= "where uri_del_flg = '0' and uri_stf_cd = '" & RsrvStaff(0) & "' and uri_ld_cd = '" & CStr(PositionRsrv) & "'"
+                strXQuery &= "where uri_del_flg = '0' and uri_stf_cd = '" & RsrvStaff(0) & "' and uri_ld_cd = '" & PositionRsrv & "'"
                 strXQuery &= " and ((uri_start <= '" & RsrvBeginDatetime.ToString("yyyy/MM/dd HH:mm:ss") & "' and '" & RsrvBeginDatetime.ToString("yyyy/MM/dd HH:mm:ss") & "' <= uri_end) "
                 strXQuery &= "or (uri_start <= '" & RsrvEndDatetime.ToString("yyyy/MM/dd HH:mm:ss") & "' and '" & RsrvEndDatetime.ToString("yyyy/MM/dd HH:mm:ss") & "' <= uri_end)) "
                 SQL3cmd = New SqlCommand(strXQuery)
@@ -123,14 +117,6 @@ Public Class Dialog1
 
             'クリックによる新規予約入力
         Else
-            strXQuery = "select count(*) from Prinorex.TRN_SalesDetails"
-            SQL2cmd = New SqlCommand(strXQuery)
-            SQL2cmd.Connection = SQL2cnn
-            If SQL2cmd.ExecuteScalar() <> 0 Then
-                data_num = SQL2cmd.ExecuteScalar() + 1
-            End If
-            SQL2cmd.Dispose()
-
             Randomize()
             ld_cd = CLng(Rnd() * 100000000)
 
@@ -144,7 +130,7 @@ Public Class Dialog1
                 strXQuery &= FormatDateTime(ForwardDate, DateFormat.ShortDate) & "' , '"
                 strXQuery &= FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & MaskedTextBox1.Text & ":00' , '"
                 strXQuery &= FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & MaskedTextBox2.Text & ":00' , "
-                strXQuery &= CStr(RsrvFreeFlag) & " , "
+                strXQuery &= RsrvFreeFlag & " , "
                 strXQuery &= "'" & course_cd & "' , "
                 strXQuery &= "'" & option_cd & "' , "
                 strXQuery &= "'-1' , '"
@@ -155,7 +141,7 @@ Public Class Dialog1
                 strXQuery &= "@mb_nm , '"
                 strXQuery &= MaskedTextBox3.Text & "' , '"
                 strXQuery &= MaskedTextBox3.Text & "' , '"
-                strXQuery &= CStr(ld_cd) & "' , "
+                strXQuery &= ld_cd & "' , "
                 strXQuery &= "0 , "
                 strXQuery &= "0 , "
                 strXQuery &= "0 , "
@@ -165,7 +151,7 @@ Public Class Dialog1
                 strXQuery &= "0 , "
                 strXQuery &= "0 , '"
                 strXQuery &= "0' , "
-                strXQuery &= CStr(ManagerCd) & " )"
+                strXQuery &= ManagerCd & " )"
                 SQL3cmd = New SqlCommand(strXQuery)
                 SQL3cmd.Connection = SQL3cnn
                 SQL3cmd.Parameters.AddWithValue("@mb_cd", TextBox1.Text)
@@ -197,9 +183,6 @@ Public Class Dialog1
     End Sub
 
     Private Sub Dialog1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim Item As Object = "0000"
-        Dim ret(8) As String
-        Dim arg(8) As String
         Dim index As Integer
         Dim ExtensionTime As Integer
 
@@ -230,7 +213,7 @@ Public Class Dialog1
             RsrvBeginDatetime = DateTime.ParseExact(FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & RsrvTimeExec & ":00", "yyyy/MM/dd HH:mm:ss", Nothing)
             RsrvEndDatetime = DateAdd(DateInterval.Minute, 9, RsrvBeginDatetime)
 
-            strXQuery = "select * from Prinorex.TRN_SalesDetails where uri_del_flg = '0' and uri_stf_cd = '" & RsrvStaff(0) & "' and uri_ld_cd = '" & CStr(PositionRsrv) & "' and " & _
+            strXQuery = "select * from Prinorex.TRN_SalesDetails where uri_del_flg = '0' and uri_stf_cd = '" & RsrvStaff(0) & "' and uri_ld_cd = '" & PositionRsrv & "' and " & _
                         "((uri_start <= '" & RsrvBeginDatetime.ToString("yyyy/MM/dd HH:mm:ss") & "' and '" & RsrvBeginDatetime.ToString("yyyy/MM/dd HH:mm:ss") & "' <= uri_end) or " & _
                         "(uri_start <= '" & RsrvEndDatetime.ToString("yyyy/MM/dd HH:mm:ss") & "' and '" & RsrvEndDatetime.ToString("yyyy/MM/dd HH:mm:ss") & "' <= uri_end)) "
             SQL2cmd = New SqlCommand(strXQuery)
@@ -259,7 +242,6 @@ Public Class Dialog1
                 TextBox1.Text = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_mb_cd"))
                 TextBox2.Text = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_mb_nm"))
                 MaskedTextBox3.Text = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_mb_tel"))
-                Item = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_rt_cd"))
             End While
             SQL2rdr.Close()
             SQL2cmd.Dispose()
@@ -398,7 +380,7 @@ Public Class Dialog1
         strXQuery &= MaskedTextBox3.Text & "','"
         strXQuery &= MaskedTextBox3.Text & "','"
         strXQuery &= "0',"
-        strXQuery &= CStr(ManagerCd) & ")"
+        strXQuery &= ManagerCd & ")"
         SQL3cmd = New SqlCommand(strXQuery)
         SQL3cmd.Connection = SQL3cnn
         SQL3cmd.Parameters.AddWithValue("@mb_name", TextBox2.Text)

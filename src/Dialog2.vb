@@ -31,18 +31,6 @@ Public Class Dialog2
     Private Sub Dialog2_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
         ' ** 立ち上げ時にデータをセットする **  */
         SaveRoom = CountRoom
-        Dim strStatus As Integer
-        '***  レジデント検索  ***'
-        strXQuery = "select * from Prinorex.TRN_SalesDetails where uri_del_flg = '0' and ( uri_status < 8 or uri_status = 9 ) and uri_stf_cd = @stf and uri_ld_cd = @ld and uri_rm_cd = @rm"
-        SQL2cmd = New SqlClient.SqlCommand(strXQuery)
-        SQL2cmd.Connection = SQL2cnn
-        AddRoomParameters(SQL2cmd)
-        SQL2rdr = SQL2cmd.ExecuteReader()
-        If SQL2rdr.Read Then
-            strStatus = CType(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_status")), Integer)
-        End If
-        SQL2rdr.Close()
-        SQL2cmd.Dispose()
     End Sub
 
     ''' <summary>
@@ -52,19 +40,18 @@ Public Class Dialog2
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         ' ** スタートボタンクリック **  */
         CountRoom = SaveRoom
-        Dim strTime As Integer
-        Dim strUrikake As Integer
-        Dim strOPUrikake As Integer
+        Dim intTime As Integer
+        Dim intUrikake As Integer
+        Dim intOPUrikake As Integer
         ' Stays Nothing when no status 2 row is found. VB compares Nothing as equal to "", so no
         ' visit is logged in that case.
         Dim strMemb As String
-        Dim strEncho As Integer
         Dim strCourse As String
         Dim strOption As String
-        Dim strU_Encho As Integer
-        Dim strU_shimei As Integer
-        Dim strG_Encho As Integer
-        Dim strG_shimei As Integer
+        Dim intU_Encho As Integer
+        Dim intU_shimei As Integer
+        Dim intG_Encho As Integer
+        Dim intG_shimei As Integer
         '***  売上明細検索  ***'
         strXQuery = "select * from Prinorex.TRN_SalesDetails where uri_del_flg = '0' and uri_status = 2 and uri_stf_cd = @stf and uri_ld_cd = @ld and uri_rm_cd = @rm"
         SQL2cmd = New SqlClient.SqlCommand(strXQuery)
@@ -76,16 +63,15 @@ Public Class Dialog2
             strMemb = CType(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_mb_cd")), String)
             strCourse = CType(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_rt_cd")), String)
             strOption = CType(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_op_cd")), String)
-            strEncho = CType(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("uri_encho_cnt")), Integer)
         End If
         SQL2rdr.Close()
         SQL2cmd.Dispose()
 
         '***  コース検索  ***'
-        strOPUrikake = 0
+        intOPUrikake = 0
         ' Starts the totals at zero so that a missing course or option row adds nothing.
-        strUrikake = 0
-        strTime = 0
+        intUrikake = 0
+        intTime = 0
         strXQuery = "select * from Prinorex.MST_Course where rt_cd = @rt"
         SQL2cmd = New SqlClient.SqlCommand(strXQuery)
         SQL2cmd.Connection = SQL2cnn
@@ -93,11 +79,11 @@ Public Class Dialog2
         SQL2cmd.Parameters.AddWithValue("@rt", If(strCourse, ""))
         SQL2rdr = SQL2cmd.ExecuteReader()
         If SQL2rdr.Read Then
-            strTime = CType(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_time")), Integer)
-            strUrikake = CType(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_kingaku")), Integer)
-            ' Time is in minutes. strOPUrikake is price minus rieki. A course of 60 minutes, 8000
+            intTime = CType(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_time")), Integer)
+            intUrikake = CType(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_kingaku")), Integer)
+            ' Time is in minutes. intOPUrikake is price minus rieki. A course of 60 minutes, 8000
             ' and rieki 3000 gives 60, 8000 and 5000.
-            strOPUrikake = CType(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_kingaku")) - SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_rieki")), Integer)
+            intOPUrikake = CType(SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_kingaku")) - SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_rieki")), Integer)
         End If
         SQL2rdr.Close()
         SQL2cmd.Dispose()
@@ -111,9 +97,9 @@ Public Class Dialog2
         If SQL2rdr.Read Then
             ' The option adds onto the course. An option of 15 minutes, 2000 and rieki 500 brings
             ' the totals to 75, 10000 and 6500.
-            strTime = strTime + SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_time"))
-            strUrikake = strUrikake + SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_kingaku"))
-            strOPUrikake = strOPUrikake + (SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_kingaku")) - SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_rieki")))
+            intTime = intTime + SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_time"))
+            intUrikake = intUrikake + SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_kingaku"))
+            intOPUrikake = intOPUrikake + (SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_kingaku")) - SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_rieki")))
         End If
         SQL2rdr.Close()
         SQL2cmd.Dispose()
@@ -150,12 +136,12 @@ Public Class Dialog2
 
         '***  売上明細更新 + ステータス更新  ***'
         strXQuery = "update Prinorex.TRN_SalesDetails set uri_status = 3 , uri_start = '" & Now.ToString("yyyy/MM/dd HH:mm:ss") & "' , " _
-                    & "uri_end = '" & DateAdd(DateInterval.Minute, strTime, Now).ToString("yyyy/MM/dd HH:mm:ss") & "', " _
-                    & "uri_u_encho = " & strU_Encho & ", uri_u_shimei = " & strU_shimei & ", uri_u_course = " & strUrikake & ", uri_u_kingaku = " & strUrikake + strU_Encho + strU_shimei & ", " _
-                    & "uri_g_encho = " & strG_Encho & ", uri_g_shimei = " & strG_shimei & ", uri_g_course = " & strOPUrikake & ", uri_g_kingaku = " & strOPUrikake + strG_Encho + strG_shimei _
+                    & "uri_end = '" & DateAdd(DateInterval.Minute, intTime, Now).ToString("yyyy/MM/dd HH:mm:ss") & "', " _
+                    & "uri_u_encho = " & intU_Encho & ", uri_u_shimei = " & intU_shimei & ", uri_u_course = " & intUrikake & ", uri_u_kingaku = " & intUrikake + intU_Encho + intU_shimei & ", " _
+                    & "uri_g_encho = " & intG_Encho & ", uri_g_shimei = " & intG_shimei & ", uri_g_course = " & intOPUrikake & ", uri_g_kingaku = " & intOPUrikake + intG_Encho + intG_shimei _
                     & " where uri_del_flg = '0' and uri_status = 2 and uri_stf_cd = @stf and uri_ld_cd = @ld and uri_rm_cd = @rm"
 
-        ' The update sets start to now and end to now plus strTime minutes. With 75 minutes, a
+        ' The update sets start to now and end to now plus intTime minutes. With 75 minutes, a
         ' start at 10:00 ends at 11:15. Now is read separately for each. The "/" in the format is
         ' the current culture's date separator. uri_u_kingaku is course plus encho plus shimei,
         ' and uri_g_kingaku likewise. Writes go through SQL3cnn, while reads use SQL2cnn.

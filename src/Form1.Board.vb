@@ -166,7 +166,6 @@ Partial Public Class Form1
         'Wモード用のための仮設定
         '--------------------------------------
         '行数（スタッフ代、来客数）
-        CountRow = Rcount
         ' The grid has a header row, a visitor row, then a pair of rows per shift. With no shifts
         ' it still keeps the two rows that are frozen and written below.
         DataGridView2.RowCount = Rcount * 2 + 2

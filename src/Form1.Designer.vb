@@ -608,7 +608,6 @@ Partial Public Class Form1
     Dim Ccount As Integer
     Dim CountCol As Integer
     Dim Rcount As Integer
-    Dim CountRow As Integer
     Dim ReturnColumn As Integer
     Dim ReturnRow As Integer
     Dim ReturnColumn1 As Integer
@@ -624,7 +623,7 @@ Partial Public Class Form1
     Dim PageCounter As Integer
     Dim SalesAmount As Integer
     Dim PageCurrent As Integer
-    Dim SessionCurrent As Integer
+    Dim SectionCurrent As Integer
     Dim ErrCode As Integer
 
 End Class

@@ -102,7 +102,7 @@ Partial Public Class Form1
         ' course reader. PrintDocument2 resets them again for each print job (BeginPrint).
         PageCurrent = 0
         SalesAmount = 0
-        SessionCurrent = 1
+        SectionCurrent = 1
         PrintPreviewDialog1.ShowDialog()
     End Sub
 
@@ -184,7 +184,7 @@ Partial Public Class Form1
         ' course reader and a zero total.
         PageCurrent = 0
         SalesAmount = 0
-        SessionCurrent = 1
+        SectionCurrent = 1
     End Sub
 
     Private Sub PrintDocument2_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument2.PrintPage
@@ -245,9 +245,9 @@ Partial Public Class Form1
         Next
 
         ' The reader is opened only on the first page of the first section and is read across
-        ' later PrintPage calls. PageCurrent and SessionCurrent are therefore reset at the start
+        ' later PrintPage calls. PageCurrent and SectionCurrent are therefore reset at the start
         ' of each print job (BeginPrint).
-        If PageCurrent = 1 And SessionCurrent = 1 Then
+        If PageCurrent = 1 And SectionCurrent = 1 Then
             strXQuery = "select * from Prinorex.MST_Course where rt_cd != '0000'"
             SQL1cmd = New SqlCommand(strXQuery)
             SQL1cmd.Connection = SQL1cnn
@@ -261,7 +261,7 @@ Partial Public Class Form1
             ' EndOfFile holds True while a row was read, or when the options are still to be read.
             EndOfFile = SQL1rdr.Read
             If EndOfFile Then
-                If SessionCurrent = 1 Then
+                If SectionCurrent = 1 Then
                     e.Graphics.DrawString(SQL1rdr.GetValue(SQL1rdr.GetOrdinal("rt_nm")), prnFont2, Brushes.Black, x + 0, y + (counter + 4) * 18)
                     kingaku = SQL1rdr.GetValue(SQL1rdr.GetOrdinal("rt_kingaku"))
                     strXQuery = "select count(*) from Prinorex.TRN_SalesDetails where uri_d = @uri_d and uri_rt_cd = @cd and uri_del_flg = 0 "
@@ -289,14 +289,14 @@ Partial Public Class Form1
             Else
                 ' When the courses run out, the same loop continues with options. The slot used
                 ' for this switch stays blank.
-                If SessionCurrent = 1 Then
+                If SectionCurrent = 1 Then
                     SQL1rdr.Close()
                     SQL1cmd.Dispose()
                     strXQuery = "select * from Prinorex.MST_Option where op_cd > 0"
                     SQL1cmd = New SqlCommand(strXQuery)
                     SQL1cmd.Connection = SQL1cnn
                     SQL1rdr = SQL1cmd.ExecuteReader()
-                    SessionCurrent = 2
+                    SectionCurrent = 2
                     EndOfFile = True
                 Else
                     Exit For
