@@ -184,7 +184,7 @@ Public Class Dialog1
 
     Private Sub Dialog1_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim index As Integer
-        Dim ExtensionTime As Integer
+        Dim ProcTime As Integer
 
         Dim RsrvBeginDatetime As DateTime
         Dim RsrvEndDatetime As DateTime
@@ -265,7 +265,7 @@ Public Class Dialog1
             Next
 
             'コースの表示　初期化
-            ExtensionTime = 0
+            ProcTime = 0
             If (ComboBox2.Items.Count) Then
                 ComboBox2.SelectedIndex = 0
             Else
@@ -278,8 +278,8 @@ Public Class Dialog1
                 SQL2cmd.Connection = SQL2cnn
                 SQL2rdr = SQL2cmd.ExecuteReader
                 If SQL2rdr.Read() = True Then
-                    ExtensionTime = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_time"))
-                    MaskedTextBox2.Text = DateAdd(DateInterval.Minute, ExtensionTime, DateTime.Parse(FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & RsrvTime(0) & ":00")).ToString("HH:mm")
+                    ProcTime = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_time"))
+                    MaskedTextBox2.Text = DateAdd(DateInterval.Minute, ProcTime, DateTime.Parse(FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & RsrvTime(0) & ":00")).ToString("HH:mm")
                 End If
                 SQL2rdr.Close()
                 SQL2cmd.Dispose()
@@ -293,8 +293,8 @@ Public Class Dialog1
                 SQL2cmd.Connection = SQL2cnn
                 SQL2rdr = SQL2cmd.ExecuteReader
                 If SQL2rdr.Read() = True Then
-                    ExtensionTime += SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_time"))
-                    MaskedTextBox2.Text = DateAdd(DateInterval.Minute, ExtensionTime, DateTime.ParseExact(FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & RsrvTime(0) & ":00", "yyyy/MM/dd HH:mm:ss", Nothing)).ToString("yyyy/MM/dd HH:mm:ss")
+                    ProcTime += SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_time"))
+                    MaskedTextBox2.Text = DateAdd(DateInterval.Minute, ProcTime, DateTime.ParseExact(FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & RsrvTime(0) & ":00", "yyyy/MM/dd HH:mm:ss", Nothing)).ToString("yyyy/MM/dd HH:mm:ss")
                 End If
                 SQL2rdr.Close()
                 SQL2cmd.Dispose()
@@ -403,9 +403,9 @@ Public Class Dialog1
     End Sub
 
     Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox2.SelectedIndexChanged
-        Dim ExtensionTime As Integer
+        Dim ProcTime As Integer
 
-        ExtensionTime = 0
+        ProcTime = 0
         If IsDate(MaskedTextBox1.Text) Then
             ComboBox6.SelectedIndex = ComboBox2.SelectedIndex
             If ComboBox2.SelectedIndex <> -1 Then
@@ -414,8 +414,8 @@ Public Class Dialog1
                 SQL2cmd.Connection = SQL2cnn
                 SQL2rdr = SQL2cmd.ExecuteReader
                 If SQL2rdr.Read() = True Then
-                    ExtensionTime = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_time"))
-                    MaskedTextBox2.Text = DateAdd(DateInterval.Minute, ExtensionTime, DateTime.ParseExact(FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & MaskedTextBox1.Text & ":00", "yyyy/MM/dd HH:mm:ss", Nothing)).ToString("HH:mm")
+                    ProcTime = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_time"))
+                    MaskedTextBox2.Text = DateAdd(DateInterval.Minute, ProcTime, DateTime.ParseExact(FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & MaskedTextBox1.Text & ":00", "yyyy/MM/dd HH:mm:ss", Nothing)).ToString("HH:mm")
                 End If
                 SQL2rdr.Close()
                 SQL2cmd.Dispose()
@@ -429,8 +429,8 @@ Public Class Dialog1
                 SQL2cmd.Connection = SQL2cnn
                 SQL2rdr = SQL2cmd.ExecuteReader
                 If SQL2rdr.Read() = True Then
-                    ExtensionTime += SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_time"))
-                    MaskedTextBox2.Text = DateAdd(DateInterval.Minute, ExtensionTime, DateTime.ParseExact(FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & MaskedTextBox1.Text & ":00", "yyyy/MM/dd HH:mm:ss", Nothing)).ToString("HH:mm")
+                    ProcTime += SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_time"))
+                    MaskedTextBox2.Text = DateAdd(DateInterval.Minute, ProcTime, DateTime.ParseExact(FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & MaskedTextBox1.Text & ":00", "yyyy/MM/dd HH:mm:ss", Nothing)).ToString("HH:mm")
                 End If
                 SQL2rdr.Close()
                 SQL2cmd.Dispose()
@@ -443,9 +443,9 @@ Public Class Dialog1
     End Sub
 
     Private Sub ComboBox3_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ComboBox3.SelectedIndexChanged
-        Dim ExtensionTime As Integer
+        Dim ProcTime As Integer
 
-        ExtensionTime = 0
+        ProcTime = 0
         'コースに対する時間
         If IsDate(MaskedTextBox1.Text) Then
             ComboBox6.SelectedIndex = ComboBox2.SelectedIndex
@@ -455,8 +455,8 @@ Public Class Dialog1
                 SQL2cmd.Connection = SQL2cnn
                 SQL2rdr = SQL2cmd.ExecuteReader
                 If SQL2rdr.Read() = True Then
-                    ExtensionTime = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_time"))
-                    MaskedTextBox2.Text = DateAdd(DateInterval.Minute, ExtensionTime, DateTime.ParseExact(FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & MaskedTextBox1.Text & ":00", "yyyy/MM/dd HH:mm:ss", Nothing)).ToString("HH:mm")
+                    ProcTime = SQL2rdr.GetValue(SQL2rdr.GetOrdinal("rt_time"))
+                    MaskedTextBox2.Text = DateAdd(DateInterval.Minute, ProcTime, DateTime.ParseExact(FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & MaskedTextBox1.Text & ":00", "yyyy/MM/dd HH:mm:ss", Nothing)).ToString("HH:mm")
                 End If
                 SQL2rdr.Close()
                 SQL2cmd.Dispose()
@@ -472,8 +472,8 @@ Public Class Dialog1
                 SQL2cmd.Connection = SQL2cnn
                 SQL2rdr = SQL2cmd.ExecuteReader
                 If SQL2rdr.Read() = True Then
-                    ExtensionTime += SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_time"))
-                    MaskedTextBox2.Text = DateAdd(DateInterval.Minute, ExtensionTime, DateTime.ParseExact(FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & MaskedTextBox1.Text & ":00", "yyyy/MM/dd HH:mm:ss", Nothing)).ToString("HH:mm")
+                    ProcTime += SQL2rdr.GetValue(SQL2rdr.GetOrdinal("op_time"))
+                    MaskedTextBox2.Text = DateAdd(DateInterval.Minute, ProcTime, DateTime.ParseExact(FormatDateTime(ForwardDate, DateFormat.ShortDate) & " " & MaskedTextBox1.Text & ":00", "yyyy/MM/dd HH:mm:ss", Nothing)).ToString("HH:mm")
                 End If
                 SQL2rdr.Close()
                 SQL2cmd.Dispose()
